@@ -1,0 +1,115 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Private isActivated As Boolean
+#Region " Windows Form Designer generated code "
+
+    ''' <summary>
+    ''' InitializeComponent creates every control declared below; until it runs, each of those
+    ''' fields is Nothing, so nothing may come before it here.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' The Finally lets the base form release its window and resources even if disposing the
+        ' component container throws.
+        Try
+            ' disposing is False when called from the finalizer, where other managed objects must
+            ' not be touched.
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents tvwASearch As System.Windows.Forms.TreeView
+    Friend WithEvents tvwESearch As System.Windows.Forms.TreeView
+    Friend WithEvents tvwNSearch As System.Windows.Forms.TreeView
+    Friend WithEvents tvwDSearch As System.Windows.Forms.TreeView
+    Friend WithEvents cmdClearSearch As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents cmdReturnSelected As System.Windows.Forms.Button
+    Friend WithEvents lstSearch As System.Windows.Forms.ListBox
+    Friend WithEvents lblTrialVersion As System.Windows.Forms.Label
+    Friend WithEvents cmdExtendTrial As System.Windows.Forms.Button
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpBar1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuActDeact As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdGoICD9 As System.Windows.Forms.Button
+    Friend WithEvents mnuICDYear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuICDYearCurrent As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuICDYearNext As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuICDYearLast As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tabNew As System.Windows.Forms.TabPage
+    Friend WithEvents tvwNew As System.Windows.Forms.TreeView
+    Friend WithEvents lblNewNotes As System.Windows.Forms.Label
+    Friend WithEvents rtfNew As System.Windows.Forms.RichTextBox
+    Friend WithEvents mnuReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRptLedger As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRptTicket As System.Windows.Forms.ToolStripMenuItem
+#End Region
+
+    ''' <summary>
+    ''' These are Microsoft.VisualBasic Collections, which index from 1, unlike the 0-based List
+    ''' further down.
+    ''' </summary>
+    Private Chapters As New Collection
+    Private ALetters As New Collection
+    Private ELetters As New Collection
+    Private DLetters As New Collection
+    Private NLetters As New Collection
+
+    ''' <summary>
+    ''' These mirror the five collections above, one per tree kind, as separate instances, so
+    ''' clearing one set leaves the other intact.
+    ''' </summary>
+    Private SearchChapters As New Collection
+    Private SearchALetters As New Collection
+    Private SearchELetters As New Collection
+    Private SearchDLetters As New Collection
+    Private SearchNLetters As New Collection
+
+    Private InSearch As Boolean
+    ''' <summary>
+    ''' FoundDx and FoundNd are Nothing until assigned, so code reading them must check first.
+    ''' </summary>
+    Private FoundDx As Icd10Diag
+    Private FoundNd As TreeNode
+    Private Dx10s As New List(Of String)
+    ''' <summary>
+    ''' Both arrays are Nothing until assigned, and UBound or For Each on them before then throws.
+    ''' </summary>
+    Private AlphaSearch() As String
+    Private SearchText As String = ""
+    Private SearchTerms() As String
+    ''' <summary>
+    ''' The bound of 6 gives seven entries, indices 0 through 6.
+    ''' </summary>
+    Private TabColor(6) As Color
+    Private FindTabDxInProgress As Boolean
+    Private MouseUpX As Integer
+    Private MouseUpY As Integer
+    Private MouseButton As MouseButtons
+    Private NodeJustExpanded As Boolean
+    Private SelectionMode As Boolean
+    Private LookupMode As Boolean
+    Private SaveNewTab As TabPage
+    Private NewTabVisible As Boolean = True
+
+
+    Private DataLocation As String = ""
+
+End Class
