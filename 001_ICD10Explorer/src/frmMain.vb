@@ -112,4 +112,86 @@ Partial Public Class frmMain
 
     Private DataLocation As String = ""
 
+    ''' <summary>
+    ''' The ICD year the window shows.
+    ''' </summary>
+    Friend CurrYear As Integer
+
+    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ShowYear(GetDefaultYear())
+    End Sub
+
+    ''' <summary>
+    ''' Makes Year the ICD year of the window: the readers and the descriptions follow it, the
+    ''' tabs are loaded for it and the title shows it.
+    ''' </summary>
+    Private Sub ShowYear(ByVal Year As Integer)
+        CurrYear = Year
+        Dg10.SelectedYear = CurrYear
+        I10Gem.SelectedYear = CurrYear
+        I09Gem.SelectedYear = CurrYear
+        LoadDescriptions(CurrYear)
+        LoadTabular()
+        Me.Text = "ICD-10 Explorer - ICD Year " & CurrYear
+    End Sub
+
+    ''' <summary>
+    ''' Splits Text at word boundaries into lines that fit tvw's width at node level Level. The
+    ''' collection is 1-based and holds at least one line.
+    ''' </summary>
+    Private Function WordwrapText(ByVal Text As String, ByVal tvw As TreeView, ByVal Level As Integer) As Collection
+        Dim Lines As New Collection
+        Dim Line As String = ""
+        Dim Word As String
+        Dim Width As Integer
+
+        ' A node at Level is indented Level + 1 times, and its plus sign takes about one more.
+        Width = tvw.ClientSize.Width - tvw.Indent * (Level + 2)
+        For Each Word In Text.Split(" "c)
+            If Line <> "" AndAlso TextRenderer.MeasureText(Line & " " & Word, tvw.Font).Width > Width Then
+                Lines.Add(Line)
+                Line = Word
+            Else
+                Line = If(Line = "", Word, Line & " " & Word)
+            End If
+        Next
+        Lines.Add(Line)
+        Return Lines
+    End Function
+
+    ''' <summary>
+    ''' Adds a Caption node under Parent and, under it, each line of Text, word-wrapped when Wrap
+    ''' is True, with the rest of a wrapped line nested under its first part.
+    ''' </summary>
+    Private Sub AddNodes(ByVal tvw As TreeView, ByVal Parent As TreeNode, ByVal Text As String, ByVal Caption As String, ByVal Wrap As Boolean)
+        Dim ndeCaption As TreeNode
+        Dim ndeLine As TreeNode
+        Dim arr As Collection
+        Dim i As Integer
+
+        ndeCaption = Parent.Nodes.Add(Caption)
+        For Each Line As String In Split(Text, vbCrLf)
+            If Wrap Then
+                arr = WordwrapText(Line, tvw, ndeCaption.Level + 1)
+            Else
+                arr = New Collection
+                arr.Add(Line)
+            End If
+            ndeLine = ndeCaption.Nodes.Add(arr(1))
+            For i = 2 To arr.Count
+                ndeLine.Nodes.Add(arr(i))
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' True when Text holds every word of SearchTerms, ignoring case.
+    ''' </summary>
+    Private Function MatchesSearchText(ByVal Text As String) As Boolean
+        For Each Term As String In SearchTerms
+            If Text.IndexOf(Term, StringComparison.CurrentCultureIgnoreCase) = -1 Then Return False
+        Next
+        Return True
+    End Function
+
 End Class

@@ -597,6 +597,23 @@ Public Class frmPrintPreviewNoChart
         ' 120 down, Y reads -120, and the new position is 120 - 120 = 0.
         ScrollVertical(pnlView.AutoScrollPosition.Y)
     End Sub
+    ' --------------------------------------------------------------
+    ' Procedure.... ResizePicture
+    ' Purpose...... Size the page image to the printable page at the
+    '               current zoom, and fit the print font to the
+    '               heading's width when FitFont is True
+    ' --------------------------------------------------------------
+    Private Sub ResizePicture(ByVal pic As PictureBox, ByVal FitFont As Boolean)
+        ' HardRect is in hundredths of an inch, drawn one to one in pixels at a zoom of 1.
+        PageRect = New Rectangle(0, 0, CInt(HardRect.Width * Zoom), CInt(HardRect.Height * Zoom))
+        bm = New Bitmap(PageRect.Width, PageRect.Height)
+        gbm = Graphics.FromImage(bm)
+        gbm.Clear(Color.White)
+        pic.Size = bm.Size
+        If FitFont Then
+            SetPrinterFontSize(gbm, PrtHeader.Width, PageRect.Width - (2 * LM), "Courier New", MaxFontSize, MinFontSize)
+        End If
+    End Sub
 #End Region
 
 #Region " Navigation Events "

@@ -777,7 +777,7 @@ Public Class Dates
                     Res = S
 
                     If InStr(S, "A") <> 0 Then
-                        Res = "0" & S.Substring(1, 2)
+                        Res = "0" & S.Substring(0, 3)
                     Else
                         If InStr(S, "P") <> 0 Then Res = (Val(S.Substring(0, 1)) + 12).ToString & S.Substring(1, 2)
 

@@ -1,0 +1,39 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts the program's forms the way the program does, in the folder of the sample data that
+''' the build copies next to the tests.
+''' </summary>
+Module Program
+
+    Function StartMain() As frmMain
+        Dim f As frmMain
+
+        Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
+        General.DataPath = "." & Path.DirectorySeparatorChar
+        f = New frmMain
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' Raises one of a control's events (OnClick, OnValidating...) as a user's action would.
+    ''' </summary>
+    Sub Raise(ByVal Control As Object, ByVal OnEvent As String, ByVal e As EventArgs)
+        Control.GetType.GetMethod(OnEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, New Type() {e.GetType}, Nothing).Invoke(Control, New Object() {e})
+    End Sub
+
+    ''' <summary>
+    ''' The node whose text starts with Text among Nodes and their children.
+    ''' </summary>
+    Function FindNode(ByVal Nodes As TreeNodeCollection, ByVal Text As String) As TreeNode
+        For Each Node As TreeNode In Nodes
+            If Node.Text.StartsWith(Text) Then Return Node
+            FindNode = FindNode(Node.Nodes, Text)
+            If FindNode IsNot Nothing Then Exit Function
+        Next
+        Return Nothing
+    End Function
+
+End Module
