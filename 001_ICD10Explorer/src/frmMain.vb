@@ -118,6 +118,8 @@ Partial Public Class frmMain
     Friend CurrYear As Integer
 
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        TabColor = New Color() {Color.SteelBlue, Color.SeaGreen, Color.IndianRed, Color.DarkOrchid, Color.DarkOrange, Color.Goldenrod, Color.CadetBlue}
+        pnl1.BackColor = TabColor(0)
         ShowYear(GetDefaultYear())
     End Sub
 
@@ -193,5 +195,197 @@ Partial Public Class frmMain
         Next
         Return True
     End Function
+
+    ''' <summary>
+    ''' Opening a section of tvwTab or tvwTSearch replaces its dummy child with its diagnoses.
+    ''' </summary>
+    Private Sub tvwTab_BeforeExpand(ByVal sender As Object, ByVal e As TreeViewCancelEventArgs) Handles tvwTab.BeforeExpand, tvwTSearch.BeforeExpand
+        If e.Node.Nodes.Count = 0 OrElse e.Node.Nodes(0).Text <> "^NEW^" Then Exit Sub
+        e.Node.Nodes(0).Remove()
+        AddDiagNodes(e.Node.Nodes, e.Node.Tag)
+    End Sub
+
+    ''' <summary>
+    ''' Adds a node "code description" for each diagnosis of dx, each nested one under its parent.
+    ''' </summary>
+    Private Sub AddDiagNodes(ByVal Nodes As TreeNodeCollection, ByVal dx As ICD10DX)
+        Dim ndeDiag As TreeNode
+
+        For Each Diag As Icd10Diag In dx.Diags
+            ndeDiag = Nodes.Add(Diag.Code, Diag.Code & " " & Diag.Desc)
+            ndeDiag.Tag = Diag
+            AddDiagNodes(ndeDiag.Nodes, Diag)
+        Next
+    End Sub
+
+    Private Sub tvwTab_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvwTab.Click, tvwTSearch.Click
+        Dim tvw As TreeView = CType(sender, TreeView)
+
+        If tvw.SelectedNode IsNot Nothing AndAlso TypeOf tvw.SelectedNode.Tag Is Icd10Diag Then ShowDiag(tvw.SelectedNode)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the diagnosis of a node: its code, chapter, section, the diagnoses above it from the
+    ''' category down, and its notes.
+    ''' </summary>
+    Private Sub ShowDiag(ByVal nde As TreeNode)
+        Dim Diag As Icd10Diag = nde.Tag
+        Dim Chapter As ICD10Chapter
+        Dim Parents As New List(Of String)
+        Dim Subs() As TextBox = {txtDxSub1, txtDxSub2, txtDxSub3, txtDxSub4}
+        Dim Headings() As String = {"Includes", "Excludes1", "Excludes2", "Notes", "Code First", "Use Additional Code", "Code Also", "Inclusion Term", "7th Character note", "7th Characters"}
+        Dim Texts() As String = {Diag.Includes, Diag.Excludes1, Diag.Excludes2, Diag.Notes, Diag.CodeFirst, Diag.UseAdditionalCode, Diag.CodeAlso, Diag.InclusionTerm, Diag.SevenChrNote, Diag.SevenChrDef}
+        Dim Notes As String = ""
+        Dim i As Integer
+
+        txtDx.Text = Diag.Code
+        Chapter = Chapters(CStr(Diag.ChapterNumber))
+        txtDxChapter.Text = "Chapter " & Chapter.Number & ". " & Chapter.Desc
+        Do While TypeOf nde.Parent.Tag Is Icd10Diag
+            nde = nde.Parent
+            Parents.Insert(0, nde.Text)
+        Loop
+        txtDxSection.Text = nde.Parent.Tag.Range & " " & nde.Parent.Tag.Desc
+        For i = 0 To 3
+            Subs(i).Text = If(i < Parents.Count, Parents(i), "")
+        Next
+        For i = 0 To Texts.Length - 1
+            If Texts(i) <> "" Then Notes &= Headings(i) & ":" & vbCrLf & Texts(i) & vbCrLf & vbCrLf
+        Next
+        rtfNotes.Text = Notes.TrimEnd
+    End Sub
+
+    Private Sub txtDx_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtDx.Validating
+        If Not FindTabDxInProgress Then FindTabDx(txtDx.Text)
+    End Sub
+
+    ''' <summary>
+    ''' Goes to a code, with or without its dot, in any case, on the Tabular tab: opens its section,
+    ''' selects it and shows it. A valid code longer than any listed one, such as a seven-character
+    ''' code or an index code ending in "-", goes to its nearest listed parent; a code that is not
+    ''' in the year's list gives a message.
+    ''' </summary>
+    Private Sub FindTabDx(ByVal Code As String)
+        Dim Key As String
+        Dim ndeSection As TreeNode
+
+        Key = Dg10.AdjustedCode(Code).Replace("-", "")
+        If Key = "" Then Exit Sub
+        FindTabDxInProgress = True
+        FoundDx = FindDiag(Chapters, Key)
+        If FoundDx Is Nothing AndAlso Dg10.Read(Key) Then
+            Do While FoundDx Is Nothing And Key.Length > 3
+                Key = Key.Substring(0, Key.Length - 1)
+                FoundDx = FindDiag(Chapters, Key)
+            Loop
+        End If
+        If FoundDx Is Nothing Then
+            MessageBox.Show(FormatICD10(Dg10.AdjustedCode(Code)) & " is not an ICD-10 code of " & CurrYear & ".", "Code Not Found", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            tabTvw.SelectedTab = Tabular
+            tvwTSearch.Visible = False
+            tvwTab.Visible = True
+            ndeSection = tvwTab.Nodes.Find("SECTION " & FoundDx.Section, True)(0)
+            ndeSection.Expand()
+            FoundNd = ndeSection.Nodes.Find(FoundDx.Code, True)(0)
+            tvwTab.SelectedNode = FoundNd
+            FoundNd.EnsureVisible()
+            ShowDiag(FoundNd)
+        End If
+        FindTabDxInProgress = False
+    End Sub
+
+    ''' <summary>
+    ''' The diagnosis whose code without its dot is Key, among the chapters or diagnoses in Items
+    ''' and everything under them; Nothing when there is none.
+    ''' </summary>
+    Private Function FindDiag(ByVal Items As Collection, ByVal Key As String) As Icd10Diag
+        For Each Item As Object In Items
+            If TypeOf Item Is Icd10Diag AndAlso Item.Code.Replace(".", "") = Key Then Return Item
+            FindDiag = FindDiag(If(TypeOf Item Is ICD10Chapter, Item.Sections, Item.Diags), Key)
+            If FindDiag IsNot Nothing Then Exit Function
+        Next
+        Return Nothing
+    End Function
+
+    Private Sub cmdSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSearch.Click
+        RunSearch(txtSearch.Text)
+    End Sub
+
+    Private Sub txtSearch_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtSearch.KeyDown
+        If e.KeyCode = Keys.Enter Then RunSearch(txtSearch.Text)
+    End Sub
+
+    Private Sub txtSearch_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSearch.TextChanged
+        cmdSearch.Enabled = txtSearch.Text.Trim <> ""
+    End Sub
+
+    Private Sub txtSearch_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSearch.GotFocus
+        txtSearch.SelectAll()
+    End Sub
+
+    ''' <summary>
+    ''' Fills the search trees with what holds every word of Text, with the path to each match, and
+    ''' shows them in place of the full trees until the search is cleared.
+    ''' </summary>
+    Private Sub RunSearch(ByVal Text As String)
+        If Text.Trim = "" Then Exit Sub
+        SearchText = Text.Trim
+        SearchTerms = SearchText.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+        SearchChapters.Clear()
+        ShowSearchTrees(True)
+        LoadTabular()
+        If Not lstSearch.Items.Contains(SearchText) Then lstSearch.Items.Add(SearchText)
+    End Sub
+
+    Private Sub cmdClearSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdClearSearch.Click
+        ClearSearch()
+    End Sub
+
+    Private Sub ClearSearch()
+        SearchText = ""
+        ShowSearchTrees(False)
+        txtSearch.Text = ""
+    End Sub
+
+    ''' <summary>
+    ''' Empties the search trees and shows them, or the full trees, on their tabs.
+    ''' </summary>
+    Private Sub ShowSearchTrees(ByVal Searching As Boolean)
+        Dim Trees() As TreeView = {tvwTab, tvwAlpha, tvwExternal, tvwNeo, tvwDrug}
+        Dim SearchTrees() As TreeView = {tvwTSearch, tvwASearch, tvwESearch, tvwNSearch, tvwDSearch}
+        Dim i As Integer
+
+        InSearch = Searching
+        For i = 0 To Trees.Length - 1
+            SearchTrees(i).Nodes.Clear()
+            SearchTrees(i).Visible = Searching
+            Trees(i).Visible = Not Searching
+        Next
+    End Sub
+
+    Private Sub lstSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstSearch.Click
+        If lstSearch.SelectedItem IsNot Nothing Then txtSearch.Text = lstSearch.SelectedItem : RunSearch(txtSearch.Text)
+    End Sub
+
+    Private Sub lstSearch_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles lstSearch.KeyDown
+        If lstSearch.SelectedItem Is Nothing Then Exit Sub
+        Select Case e.KeyCode
+            Case Keys.Enter
+                lstSearch_Click(sender, e)
+            Case Keys.Delete
+                lstSearch.Items.Remove(lstSearch.SelectedItem)
+        End Select
+    End Sub
+
+    Private Sub cmdCollapse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCollapse.Click
+        For Each Ctl As Control In tabTvw.SelectedTab.Controls
+            If TypeOf Ctl Is TreeView AndAlso Ctl.Visible Then CType(Ctl, TreeView).CollapseAll()
+        Next
+    End Sub
+
+    Private Sub tabTvw_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabTvw.SelectedIndexChanged
+        If tabTvw.SelectedIndex >= 0 Then pnl1.BackColor = TabColor(tabTvw.SelectedIndex)
+    End Sub
 
 End Class

@@ -67,7 +67,7 @@ Public Module modICD10
     Public Function GetDx10Desc(ByVal Code As String) As String
         Dim Desc As String = ""
 
-        If DX10Descs.TryGetValue(Replace(Code, ".", "").Trim, Desc) Then Return Split(Desc, "][")(1)
+        If DX10Descs.TryGetValue(Code.Replace(".", "").Trim, Desc) Then Return Split(Desc, "][")(1)
         Return ""
     End Function
 
@@ -84,7 +84,7 @@ Public Module modICD10
         Dim X As Integer
 
         Gem.SelectedYear = I09Gem.SelectedYear
-        Gem.ICD09Code = Replace(Code, ".", "").Trim
+        Gem.ICD09Code = Code.Replace(".", "").Trim
         For Each Cluster As Cluster In Gem.ClusterGroups(0).Clusters
             If Lines.Count > 0 Then Lines.Add("Or")
             ExactMatch = True
@@ -119,7 +119,7 @@ Public Module modICD10
         If Not File.Exists(FileName) Then Return Codes
         For Each Line As String In File.ReadAllLines(FileName)
             Fields = Split(Line & vbTab & vbTab & vbTab, vbTab)
-            Fields(0) = Replace(Fields(0), ".", "").Trim
+            Fields(0) = Fields(0).Replace(".", "").Trim
             If Fields(0) <> "" Then Codes(Fields(0)) = Fields
         Next
         Return Codes
@@ -191,7 +191,7 @@ Public Class I10Dg10
     End Function
 
     Public Function AdjustedCode(ByVal Code As String) As String
-        Return Replace(Code.Trim.ToUpper, ".", "")
+        Return Code.Trim.ToUpper.Replace(".", "")
     End Function
 End Class
 
@@ -207,7 +207,7 @@ Public Class I10Dg09
         Dim Fields() As String = Nothing
 
         If Codes Is Nothing Then Codes = ReadCodeFile("ICD9.txt")
-        Read = Codes.TryGetValue(Replace(Key, ".", "").Trim.ToUpper, Fields)
+        Read = Codes.TryGetValue(Key.Replace(".", "").Trim.ToUpper, Fields)
         If Not Read Then Fields = New String() {"", "", "", ""}
         ShortDescription = Fields(1)
         LongDescription = Fields(2)
@@ -239,7 +239,7 @@ Public Class I10Gem10
     ''' </summary>
     Public Function Read(ByVal Key As String) As Boolean
         LoadYear()
-        Key = Replace(Key, ".", "").Trim
+        Key = Key.Replace(".", "").Trim
         RecPtr = 0
         Do While RecPtr < Recs.Count AndAlso String.CompareOrdinal(Recs(RecPtr).PadRight(8).Substring(0, 8).Trim, Key) < 0
             RecPtr += 1

@@ -36,4 +36,28 @@ Module Program
         Return Nothing
     End Function
 
+    Public LastBox As String = ""
+
+    ''' <summary>
+    ''' Runs Action and closes each message box that it opens, keeping the box's caption and text
+    ''' in LastBox.
+    ''' </summary>
+    Sub CloseBoxes(ByVal Action As Action)
+        Dim Timer As New Timer With {.Interval = 100}
+
+        LastBox = ""
+        AddHandler Timer.Tick, Sub()
+                                   For Each Box As Form In Application.OpenForms
+                                       If Box.GetType.Name = "MessageBoxForm" Then
+                                           LastBox = Box.Text & ": " & Box.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Box)
+                                           Box.Close()
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        Timer.Start()
+        Action()
+        Timer.Dispose()
+    End Sub
+
 End Module
