@@ -98,7 +98,7 @@ Public Module modICD10
             Next
             If ExactMatch Then Lines.Add("(Exact Match)")
         Next
-        Return Join(Lines.ToArray, vbNewLine)
+        Return String.Join(vbNewLine, Lines)
     End Function
 
     ''' <summary>

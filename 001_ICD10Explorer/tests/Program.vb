@@ -6,11 +6,15 @@
 ''' </summary>
 Module Program
 
+    Sub UseSampleData()
+        Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
+        General.DataPath = "." & Path.DirectorySeparatorChar
+    End Sub
+
     Function StartMain() As frmMain
         Dim f As frmMain
 
-        Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
-        General.DataPath = "." & Path.DirectorySeparatorChar
+        UseSampleData()
         f = New frmMain
         f.Show()
         Application.DoEvents()
