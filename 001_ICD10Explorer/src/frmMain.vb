@@ -218,11 +218,20 @@ Partial Public Class frmMain
         Next
     End Sub
 
-    Private Sub tvwTab_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvwTab.Click, tvwTSearch.Click
-        Dim tvw As TreeView = CType(sender, TreeView)
+    Private Sub tvwTab_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvwTab.Click, tvwTSearch.Click, tvwTab.NodeMouseClick, tvwTSearch.NodeMouseClick
+        Dim nde As TreeNode = ClickedNode(sender, e)
 
-        If tvw.SelectedNode IsNot Nothing AndAlso TypeOf tvw.SelectedNode.Tag Is Icd10Diag Then ShowDiag(tvw.SelectedNode)
+        If nde IsNot Nothing AndAlso TypeOf nde.Tag Is Icd10Diag Then ShowDiag(nde)
     End Sub
+
+    ''' <summary>
+    ''' The node that a click on a tree is about: the clicked one where the tree names it (Mono
+    ''' raises NodeMouseClick, not Click, for a tree), else the selected one.
+    ''' </summary>
+    Private Function ClickedNode(ByVal sender As Object, ByVal e As EventArgs) As TreeNode
+        If TypeOf e Is TreeNodeMouseClickEventArgs Then Return CType(e, TreeNodeMouseClickEventArgs).Node
+        Return CType(sender, TreeView).SelectedNode
+    End Function
 
     ''' <summary>
     ''' Shows the diagnosis of a node: its code, chapter, section, the diagnoses above it from the

@@ -3,8 +3,7 @@ Public Class TabularTests
     Private Shared Function Click(ByVal f As frmMain, ByVal tvw As TreeView, ByVal Text As String) As TreeNode
         Dim nde As TreeNode = FindNode(tvw.Nodes, Text)
 
-        tvw.SelectedNode = nde
-        Raise(tvw, "OnClick", EventArgs.Empty)
+        Raise(tvw, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(nde, MouseButtons.Left, 1, 0, 0))
         Return nde
     End Function
 
