@@ -132,6 +132,7 @@ Partial Public Class frmMain
         I09Gem.SelectedYear = CurrYear
         LoadDescriptions(CurrYear)
         LoadTabular()
+        LoadIndexes()
         Me.Text = "ICD-10 Explorer - ICD Year " & CurrYear
     End Sub
 
@@ -192,6 +193,131 @@ Partial Public Class frmMain
             If Text.IndexOf(Term, StringComparison.CurrentCultureIgnoreCase) = -1 Then Return False
         Next
         Return True
+    End Function
+
+    ''' <summary>
+    ''' Loads the Alpha, External, Neoplasms and Drug tabs for CurrYear: their trees, or, in a
+    ''' search, their search trees.
+    ''' </summary>
+    Private Sub LoadIndexes()
+        LoadIndex("index", If(SearchText = "", tvwAlpha, tvwASearch))
+        LoadIndex("eindex", If(SearchText = "", tvwExternal, tvwESearch))
+        LoadIndex("neoplasm", If(SearchText = "", tvwNeo, tvwNSearch))
+        LoadIndex("drug", If(SearchText = "", tvwDrug, tvwDSearch))
+    End Sub
+
+    ''' <summary>
+    ''' Fills tvw from this year's ICD{yyyy}_{Name}.xml: a node for each letter, its main terms
+    ''' under it and each term under its parent. A term shows its title with its code, kept in
+    ''' its Tag, or its see / see also reference; a table row keeps its six codes in its Tag, "--"
+    ''' where it has none. In a search only the terms whose titles (kept in Name) match stay, with
+    ''' the path down to them. A missing file leaves tvw empty.
+    ''' </summary>
+    Private Sub LoadIndex(ByVal Name As String, ByVal tvw As TreeView)
+        Dim FileName As String = DataLocation & "ICD" & CurrYear & "_" & Name & ".xml"
+        Dim Reader As XmlTextReader
+        Dim nde As TreeNode = Nothing
+        Dim ndeParent As TreeNode
+        Dim Col As Integer
+
+        tvw.Nodes.Clear()
+        If Not IO.File.Exists(FileName) Then Exit Sub
+        Reader = New XmlTextReader(FileName)
+        Reader.WhitespaceHandling = WhitespaceHandling.None
+
+        Do While Not Reader.EOF
+            Reader.Read()
+            Select Case Reader.NodeType
+                Case XmlNodeType.Element
+                    Select Case Reader.Name.ToUpper
+                        Case "LETTER", "MAINTERM", "TERM"
+                            ' The XML nests each term in its parent, so the open node is the parent.
+                            nde = If(nde Is Nothing, tvw.Nodes, nde.Nodes).Add("")
+                        Case "TITLE"
+                            ' The file's own title comes before the first letter.
+                            If nde IsNot Nothing Then
+                                Reader.Read()
+                                nde.Name = Reader.Value
+                                nde.Text = Reader.Value
+                            End If
+                        Case "CODE"
+                            Reader.Read()
+                            nde.Tag = Reader.Value
+                            nde.Text = nde.Text & " " & Reader.Value
+                        Case "SEE"
+                            Reader.Read()
+                            nde.Text = nde.Text & " - see " & Reader.Value
+                        Case "SEEALSO"
+                            Reader.Read()
+                            nde.Text = nde.Text & " - see also " & Reader.Value
+                        Case "CELL"
+                            If nde.Tag Is Nothing Then nde.Tag = New String() {"--", "--", "--", "--", "--", "--"}
+                            Col = Reader.GetAttribute("col")
+                            Reader.Read()
+                            nde.Tag(Col - 2) = Reader.Value
+                    End Select
+
+                Case XmlNodeType.EndElement
+                    Select Case Reader.Name.ToUpper
+                        Case "LETTER", "MAINTERM", "TERM"
+                            ' In a search a term stays when its title matches or a term under it
+                            ' stayed.
+                            ndeParent = nde.Parent
+                            If SearchText <> "" AndAlso nde.Nodes.Count = 0 AndAlso Not MatchesSearchText(nde.Name) Then nde.Remove()
+                            nde = ndeParent
+                    End Select
+            End Select
+        Loop
+
+        Reader.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Goes to the code of the clicked index term on the Tabular tab; a term without a code
+    ''' changes nothing.
+    ''' </summary>
+    Private Sub tvwAlpha_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvwAlpha.Click, tvwASearch.Click, tvwATemp.Click, tvwExternal.Click, tvwESearch.Click, tvwETemp.Click
+        Dim nde As TreeNode
+
+        nde = ClickedNode(sender)
+        If nde IsNot Nothing AndAlso nde.Tag <> "" Then FindTabDx(nde.Tag)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the six codes of the clicked table row in the labels of its tab, lblNeo0 to lblNeo5
+    ''' or lblDrug0 to lblDrug5, "--" where it has none.
+    ''' </summary>
+    Private Sub tvwNeo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvwNeo.Click, tvwNSearch.Click, tvwDrug.Click, tvwDSearch.Click
+        Dim nde As TreeNode
+        Dim Codes() As String
+        Dim i As Integer
+
+        nde = ClickedNode(sender)
+        If nde Is Nothing Then Exit Sub
+        Codes = nde.Tag
+        For i = 0 To 5
+            sender.Parent.Controls(If(sender.Parent Is Neoplasms, "lblNeo", "lblDrug") & i).Text = If(Codes Is Nothing, "--", Codes(i))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Goes to the label's code on the Tabular tab; "--" or an empty label does nothing.
+    ''' </summary>
+    Private Sub lblNeo0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblNeo0.Click, lblNeo1.Click, lblNeo2.Click, lblNeo3.Click, lblNeo4.Click, lblNeo5.Click, lblDrug0.Click, lblDrug1.Click, lblDrug2.Click, lblDrug3.Click, lblDrug4.Click, lblDrug5.Click
+        If sender.Text <> "--" And sender.Text <> "" Then FindTabDx(sender.Text)
+    End Sub
+
+    ''' <summary>
+    ''' The node whose text was clicked in tvw, or Nothing for a click beside the text or on a
+    ''' plus sign. A tree raises Click before it selects the clicked node, so the node is found
+    ''' under the mouse.
+    ''' </summary>
+    Private Function ClickedNode(ByVal tvw As TreeView) As TreeNode
+        Dim Hit As TreeViewHitTestInfo
+
+        Hit = tvw.HitTest(tvw.PointToClient(MousePosition))
+        If Hit.Location = TreeViewHitTestLocations.Label Then Return Hit.Node
+        Return Nothing
     End Function
 
 End Class
