@@ -29,6 +29,19 @@ Module Program
     End Sub
 
     ''' <summary>
+    ''' Clicks X pixels into the text of the node of tvw that starts with Text, on its tab.
+    ''' </summary>
+    Sub ClickNode(ByVal tvw As TreeView, ByVal Text As String, Optional ByVal X As Integer = 2)
+        Dim nde As TreeNode = FindNode(tvw.Nodes, Text)
+
+        CType(tvw.Parent.Parent, TabControl).SelectedTab = tvw.Parent
+        nde.EnsureVisible()
+        Application.DoEvents()
+        Cursor.Position = tvw.PointToScreen(New Drawing.Point(nde.Bounds.X + X, nde.Bounds.Y + 2))
+        Raise(tvw, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
     ''' The node whose text starts with Text among Nodes and their children.
     ''' </summary>
     Function FindNode(ByVal Nodes As TreeNodeCollection, ByVal Text As String) As TreeNode

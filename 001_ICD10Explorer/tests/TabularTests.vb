@@ -1,12 +1,5 @@
 Public Class TabularTests
 
-    Private Shared Function Click(ByVal f As frmMain, ByVal tvw As TreeView, ByVal Text As String) As TreeNode
-        Dim nde As TreeNode = FindNode(tvw.Nodes, Text)
-
-        Raise(tvw, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(nde, MouseButtons.Left, 1, 0, 0))
-        Return nde
-    End Function
-
     Private Shared Sub GoToCode(ByVal f As frmMain, ByVal Code As String)
         f.txtDx.Text = Code
         Raise(f.txtDx, "OnValidating", New ComponentModel.CancelEventArgs)
@@ -30,15 +23,15 @@ Public Class TabularTests
         Dim f As frmMain = StartMain()
 
         FindNode(f.tvwTab.Nodes, "Section A00-A09.").Expand()
-        Click(f, f.tvwTab, "A01.00 ")
+        ClickNode(f.tvwTab, "A01.00 ")
         Assert.Equal("A01.00", f.txtDx.Text)
         Assert.Equal("Chapter 1. (A00-B99) Certain infectious and parasitic diseases ", f.txtDxChapter.Text)
         Assert.StartsWith("A00-A09 Intestinal infectious diseases", f.txtDxSection.Text)
         Assert.Equal({"A01 Typhoid and paratyphoid fevers", "A01.0 Typhoid fever", "", ""}, {f.txtDxSub1.Text, f.txtDxSub2.Text, f.txtDxSub3.Text, f.txtDxSub4.Text})
-        Click(f, f.tvwTab, "A00.0 ")
+        ClickNode(f.tvwTab, "A00.0 ")
         Assert.Equal("Inclusion Term:" & vbLf & "Classical cholera", f.rtfNotes.Text.Replace(vbCr, ""))
         ' A chapter or section node leaves the diagnosis shown.
-        Click(f, f.tvwTab, "Section A00-A09.")
+        ClickNode(f.tvwTab, "Section A00-A09.")
         Assert.Equal("A00.0", f.txtDx.Text)
         f.Close()
     End Sub
