@@ -123,7 +123,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Makes Year the ICD year of the window: the readers and the descriptions follow it, the
-    ''' tabs are loaded for it and the title shows it.
+    ''' tabs are loaded for it and the title and the ICD Year menu show it.
     ''' </summary>
     Private Sub ShowYear(ByVal Year As Integer)
         CurrYear = Year
@@ -132,7 +132,12 @@ Partial Public Class frmMain
         I09Gem.SelectedYear = CurrYear
         LoadDescriptions(CurrYear)
         LoadTabular()
+        LoadIndexes()
+        LoadNewCodes()
         Me.Text = "ICD-10 Explorer - ICD Year " & CurrYear
+        mnuICDYearLast.Checked = (CurrYear = GetDefaultYear() - 1)
+        mnuICDYearCurrent.Checked = (CurrYear = GetDefaultYear())
+        mnuICDYearNext.Checked = (CurrYear = GetDefaultYear() + 1)
     End Sub
 
     ''' <summary>
@@ -193,5 +198,132 @@ Partial Public Class frmMain
         Next
         Return True
     End Function
+
+    Private Sub ICDYear_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuICDYearLast.Click, mnuICDYearCurrent.Click, mnuICDYearNext.Click
+        Dim Year As Integer
+
+        Year = GetDefaultYear()
+        If sender Is mnuICDYearLast Then Year -= 1
+        If sender Is mnuICDYearNext Then Year += 1
+        If Not IO.File.Exists(DataLocation & "ICD" & Year & "_tabular.xml") Then
+            MsgBox("ICD year " & Year & " is not installed.", MsgBoxStyle.Exclamation, "ICD Year")
+            Exit Sub
+        End If
+        ' LoadTabular fills the search tree while a search is in progress, so the search ends first.
+        ClearSearch()
+        ShowYear(Year)
+    End Sub
+
+    ''' <summary>
+    ''' Lists in tvwNew the codes of CurrYear's code file that the year before's lacks. With no
+    ''' file for the year before, the New tab is taken out until a year that has one.
+    ''' </summary>
+    Private Sub LoadNewCodes()
+        Dim OldCodes As Dictionary(Of String, String())
+
+        tvwNew.Nodes.Clear()
+        rtfNew.Clear()
+        If IO.File.Exists(DataLocation & DescriptionFile(CurrYear - 1)) <> NewTabVisible Then
+            If NewTabVisible Then
+                SaveNewTab = tabNew
+                tabTvw.TabPages.Remove(tabNew)
+            Else
+                tabTvw.TabPages.Add(SaveNewTab)
+            End If
+            NewTabVisible = Not NewTabVisible
+        End If
+        If Not NewTabVisible Then Exit Sub
+        OldCodes = ReadCodeFile(DataLocation & DescriptionFile(CurrYear - 1))
+        For Each kvp As KeyValuePair(Of String, String()) In ReadCodeFile(DataLocation & DescriptionFile(CurrYear))
+            If Not OldCodes.ContainsKey(kvp.Key) Then tvwNew.Nodes.Add(FormatICD10(kvp.Key) & " " & kvp.Value(2)).Tag = kvp.Key
+        Next
+    End Sub
+
+    Private Sub tvwNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvwNew.Click
+        Dim Node As TreeNode
+
+        ' The click selects its node only after this event, so the node is found under the mouse.
+        Node = tvwNew.GetNodeAt(tvwNew.PointToClient(Control.MousePosition))
+        If Node Is Nothing Then Exit Sub
+        Dg10.Read(Node.Tag)
+        rtfNew.Text = Dg10.Description & vbNewLine & Dg10.SevenCharNote
+    End Sub
+
+    Private Sub txtICD9_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtICD9.GotFocus
+        txtICD9.SelectAll()
+    End Sub
+
+    Private Sub txtICD9_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtICD9.TextChanged
+        lblIcd9.Text = ""
+        lblShort.Text = ""
+        lblLong.Text = ""
+        rtfICD9.Clear()
+    End Sub
+
+    Private Sub txtICD9_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtICD9.Validating
+        If txtICD9.Text.Trim = "" Then Exit Sub
+        lblIcd9.Text = Replace(txtICD9.Text, ".", "").Trim.ToUpper
+        If Not Dg9.Read(lblIcd9.Text) Then
+            lblShort.Text = "Unknown ICD-9 code."
+            Exit Sub
+        End If
+        lblShort.Text = Dg9.ShortDescription
+        lblLong.Text = Dg9.LongDescription
+        rtfICD9.Text = GetFormattedGemData9To10(lblIcd9.Text)
+    End Sub
+
+    Private Sub cmdGoICD9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdGoICD9.Click
+        ' Taking the focus from txtICD9 validates it, which looks the code up.
+        cmdGoICD9.Focus()
+    End Sub
+
+    Private Sub mnuRptLedger_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuRptLedger.Click
+        Dim Report As New frmLedgerReport
+
+        Report.ShowDialog()
+        Report.Dispose()
+    End Sub
+
+    Private Sub mnuRptTicket_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuRptTicket.Click
+        Dim Report As New frmChgTicketReport
+
+        Report.CurrYear = CurrYear
+        Report.ShowDialog()
+        Report.Dispose()
+    End Sub
+
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
+        MsgBox(My.Application.Info.Title & vbCrLf & "Version " & My.Application.Info.Version.ToString & vbCrLf & "ICD Year " & CurrYear, MsgBoxStyle.Information, "About")
+    End Sub
+
+    Private Sub mnuHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
+        MsgBox("The tabs show the tabular list, the alphabetic and external cause indexes, the neoplasm and drug tables, ICD-9 codes with their ICD-10 approximations, and the codes new in this ICD year." & vbCrLf & vbCrLf & _
+               "Type a code in the code box to go to it in the tabular list; Return Selected hands the code shown there back to the program that started this one." & vbCrLf & vbCrLf & _
+               "Search finds the words you type in the tab shown; Clear Search ends the search." & vbCrLf & vbCrLf & _
+               "ICD Year chooses the year before, this year or the next one, when installed." & vbCrLf & vbCrLf & _
+               "Reports prints the ledger diagnosis report and the charge ticket validation report.", MsgBoxStyle.Information, "Help")
+    End Sub
+
+    Private Sub Licence_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuActDeact.Click, cmdExtendTrial.Click
+        Dim Code As String
+        Dim Server As New LicenceServer
+
+        If sender Is cmdExtendTrial Then
+            Code = InputBox("Enter the trial extension code:", "Extend Trial")
+        Else
+            Code = InputBox("Enter the activation key:", "Activate/Deactivate")
+        End If
+        If Code.Trim = "" Then Exit Sub
+        MsgBox(Server.Request(If(sender Is cmdExtendTrial, "Extend", "Activate"), Code.Trim), MsgBoxStyle.Exclamation, "ICD-10 Explorer")
+    End Sub
+
+    Private Sub cmdReturnSelected_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdReturnSelected.Click
+        If txtDx.Text.Trim = "" Then
+            MsgBox("Choose a diagnosis code first.", MsgBoxStyle.Information, "Return Selected")
+            Exit Sub
+        End If
+        IO.File.WriteAllText(General.DataPath & "ICD10ExplorerSelected" & General.PortNumber & ".txt", txtDx.Text.Trim)
+        Me.Close()
+    End Sub
 
 End Class
