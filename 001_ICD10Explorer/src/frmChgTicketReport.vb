@@ -24,7 +24,7 @@ Public Class frmChgTicketReport
         OrigYear = CurrYear
 
         For Each CurrFile In Directory.GetFiles(DataPath, "*.ctk")
-            CurrFile = CurrFile.Substring(CurrFile.LastIndexOf("\") + 1)
+            CurrFile = Path.GetFileName(CurrFile)
             cboTickets.Items.Add(CurrFile)
         Next
 
@@ -108,6 +108,8 @@ Public Class frmChgTicketReport
 
         ' The port number in the name gives each port its own report file.
         PrintFile = New StreamWriter(DataPath & "ICD10ExplorerTicketReport" & General.PortNumber & ".Prt")
+        ' The preview splits the file at vbCrLf, whatever line end the platform writes.
+        PrintFile.NewLine = vbCrLf
         PrintFile.WriteLine("M/D Prt")
         PrintFile.WriteLine("^*^^ICD10 Validation Report^^For " & cboTickets.SelectedItem.ToString & "^^ ICD-10  Description                                                  Problem^^^^110^^" & _
                             Practice & "^^" & PortNumber & "^^" & Now.ToString("MM/dd/yyyy"))

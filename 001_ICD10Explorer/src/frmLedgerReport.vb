@@ -537,6 +537,8 @@ Public Class frmLedgerReport
 
         ' The file name must match the PrintFile path set in cmdOk_Click.
         SR = New System.IO.StreamWriter(General.DataPath & "ICD10ExplorerLedgerReport" & General.PortNumber & ".Prt")
+        ' The preview splits the file at vbCrLf, whatever line end the platform writes.
+        SR.NewLine = vbCrLf
         SR.WriteLine("M/D Prt")
         SR.WriteLine("^*^^Ledger Diagnosis Report^^For " & Me.txtFrom.Text & " To " & Me.txtTo.Text & If(Me.chkSort.Checked = True, " (Sorted)", "") & If(Me.chkTop80.Checked = True, " (Top 80)", "") & "^^^^^^122^^" & General.Practice & "^^" & General.PortNumber & "^^" & Now.ToString("MM/dd/yyyy"))
 
