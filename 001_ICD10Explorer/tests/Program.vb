@@ -36,4 +36,33 @@ Module Program
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Does Act while a timer hands Answer each window opened over frmMain (message and input
+    ''' boxes, reports), as a user at the screen would answer it.
+    ''' </summary>
+    Sub Answering(ByVal Answer As Action(Of Form), ByVal Act As Action)
+        Dim T As New Timer
+
+        T.Interval = 200
+        AddHandler T.Tick, Sub()
+                               For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If Not TypeOf Frm Is frmMain Then Answer(Frm)
+                               Next
+                           End Sub
+        T.Start()
+        Act()
+        T.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' The text of a message box (Mono's MessageBoxForm keeps it in msgbox_text), or Nothing for
+    ''' another window.
+    ''' </summary>
+    Function BoxText(ByVal Frm As Form) As String
+        Dim Field As Reflection.FieldInfo = Frm.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+
+        If Field Is Nothing Then Return Nothing
+        Return Field.GetValue(Frm)
+    End Function
+
 End Module
