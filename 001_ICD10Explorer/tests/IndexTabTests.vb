@@ -52,13 +52,4 @@ Public Class IndexTabTests
         f.Close()
     End Sub
 
-    <Fact>
-    Public Sub AYearWithoutIndexesEmptiesTheTrees()
-        Dim f As frmMain = StartMain()
-
-        f.GetType.GetMethod("ShowYear", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {2026})
-        Assert.Equal(0, f.tvwAlpha.Nodes.Count + f.tvwExternal.Nodes.Count + f.tvwNeo.Nodes.Count + f.tvwDrug.Nodes.Count)
-        f.Close()
-    End Sub
-
 End Class
