@@ -33,14 +33,9 @@ Public Class MainWindowTests
     <Fact>
     Public Sub ListsTheNewCodesAndShowsTheClickedOne()
         Dim f As frmMain = StartMain()
-        Dim Node As TreeNode
 
         Assert.Equal({"E11A E11.A Type 2 diabetes mellitus without complications in remission", "I1A I1A Other hypertension", "I1A0 I1A.0 Resistant hypertension"}, f.tvwNew.Nodes.Cast(Of TreeNode).Select(Function(n) n.Tag & " " & n.Text))
-        f.tabTvw.SelectedTab = f.tabNew
-        Application.DoEvents()
-        Node = f.tvwNew.Nodes(2)
-        Cursor.Position = f.tvwNew.PointToScreen(New Drawing.Point(Node.Bounds.X + 5, Node.Bounds.Y + 5))
-        Raise(f.tvwNew, "OnClick", EventArgs.Empty)
+        ClickNode(f.tvwNew, "I1A.0 ")
         Assert.StartsWith("Resistant hypertension", f.rtfNew.Text)
         f.Close()
     End Sub

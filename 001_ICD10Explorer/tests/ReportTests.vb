@@ -28,13 +28,20 @@ Public Class ReportTests
     Public Sub PrintsTheLedgerReport()
         Dim f As frmMain = StartMain()
         Dim Prt As String
+        Dim AllDoctors As Boolean = False
+        Dim Fill As Action(Of Form) = Sub(Frm)
+                                          With CType(Frm, frmLedgerReport)
+                                              .txtFrom.Text = "01/01/2015"
+                                              .txtTo.Text = "12/31/2026"
+                                              .lvwDoctors.Items(0).Checked = AllDoctors
+                                          End With
+                                      End Sub
 
-        Prt = RunReport(f.mnuRptLedger, "ICD10ExplorerLedgerReport1.Prt", Sub(Frm)
-                                                                              With CType(Frm, frmLedgerReport)
-                                                                                  .txtFrom.Text = "01/01/2015"
-                                                                                  .txtTo.Text = "12/31/2026"
-                                                                              End With
-                                                                          End Sub)
+        Prt = RunReport(f.mnuRptLedger, "ICD10ExplorerLedgerReport1.Prt", Fill)
+        Assert.Contains("Report restricted to the following doctors:" & vbCrLf & "    02" & vbCrLf, Prt)
+        Assert.DoesNotContain("25040", Prt)
+        AllDoctors = True
+        Prt = RunReport(f.mnuRptLedger, "ICD10ExplorerLedgerReport1.Prt", Fill)
         ' 78060 is a payment, a deleted doctor's and before the From date; E11.9 after the To date.
         Assert.DoesNotContain("78060", Prt)
         Assert.DoesNotContain("Diagnosis: E11.9,", Prt)
