@@ -128,6 +128,8 @@ Partial Public Class frmMain
     ''' tabs are loaded for it and the title and the ICD Year menu show it.
     ''' </summary>
     Private Sub ShowYear(ByVal Year As Integer)
+        Dim DefaultYear As Integer = GetDefaultYear()
+
         CurrYear = Year
         Dg10.SelectedYear = CurrYear
         I10Gem.SelectedYear = CurrYear
@@ -137,9 +139,9 @@ Partial Public Class frmMain
         LoadIndexes()
         LoadNewCodes()
         Me.Text = "ICD-10 Explorer - ICD Year " & CurrYear
-        mnuICDYearLast.Checked = (CurrYear = GetDefaultYear() - 1)
-        mnuICDYearCurrent.Checked = (CurrYear = GetDefaultYear())
-        mnuICDYearNext.Checked = (CurrYear = GetDefaultYear() + 1)
+        mnuICDYearLast.Checked = (CurrYear = DefaultYear - 1)
+        mnuICDYearCurrent.Checked = (CurrYear = DefaultYear)
+        mnuICDYearNext.Checked = (CurrYear = DefaultYear + 1)
     End Sub
 
     ''' <summary>
