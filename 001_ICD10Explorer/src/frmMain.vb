@@ -548,6 +548,7 @@ Partial Public Class frmMain
         If IO.File.Exists(DataLocation & DescriptionFile(CurrYear - 1)) <> NewTabVisible Then
             If NewTabVisible Then
                 SaveNewTab = tabNew
+                If tabTvw.SelectedTab Is tabNew Then tabTvw.SelectedTab = Tabular
                 tabTvw.TabPages.Remove(tabNew)
             Else
                 tabTvw.TabPages.Add(SaveNewTab)

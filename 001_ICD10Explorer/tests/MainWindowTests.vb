@@ -7,6 +7,7 @@ Public Class MainWindowTests
 
         f.txtSearch.Text = "fever"
         Raise(f.cmdSearch, "OnClick", EventArgs.Empty)
+        f.tabTvw.SelectedTab = f.tabNew
         Answering(Sub(Frm)
                       Boxes.Add(BoxText(Frm))
                       Frm.Close()
@@ -21,6 +22,7 @@ Public Class MainWindowTests
         Assert.Equal("", GetDx10Desc("E11A"))
         Assert.False(CType(FindNode(f.tvwTab.Nodes, "Section I10-I1A.").Tag, ICD10Section).Diags.Contains("I1A"))
         Assert.False(f.tabTvw.TabPages.Contains(f.tabNew))
+        Assert.Same(f.Tabular, f.tabTvw.SelectedTab)
         ' The search is cleared, and 2026 has no index files.
         Assert.True(f.tvwTab.Visible And Not f.tvwTSearch.Visible)
         Assert.Equal(0, f.tvwAlpha.Nodes.Count + f.tvwExternal.Nodes.Count + f.tvwNeo.Nodes.Count + f.tvwDrug.Nodes.Count)
