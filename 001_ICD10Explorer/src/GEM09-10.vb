@@ -174,7 +174,7 @@ Public Class Gem10To09
         Dim Dx10s As New List(Of String)
         I10Gem.Read(cDx10)
         Do While I10Gem.GetNextGemLine()
-            If I10Gem.Dx10.Substring(0, cDx10.Length) <> cDx10 Then Exit Do
+            If Left(I10Gem.Dx10, cDx10.Length) <> cDx10 Then Exit Do
             ' Keeps each full code once, in the order it first appears.
             If Not Dx10s.Contains(I10Gem.Dx10) Then Dx10s.Add(I10Gem.Dx10)
         Loop

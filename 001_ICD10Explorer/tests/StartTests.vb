@@ -59,16 +59,18 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub MappingsToICD9()
+    Public Sub MapsAnICD10CodeAndTheCodesUnderItToICD9Clusters()
+        Dim Map As New Gem10To09
+        Dim Groups As Func(Of String()) = Function() Map.ClusterGroups.Select(Function(g) g.Code & " " & String.Join(" ", g.Clusters.Select(Function(c) "[" & String.Join(",", c.DxCodes.Select(Function(d) d.Code)) & "]"))).ToArray
+
         UseSampleData()
         I10Gem.SelectedYear = 2027
-        Assert.True(I10Gem.Read("I10") And I10Gem.GetNextGemLine())
-        Assert.Equal({"I10", "4019", "True", "0", "0"}, {I10Gem.Dx10, I10Gem.Dx09, I10Gem.Approximate.ToString, I10Gem.Scenario, I10Gem.ChoiceList})
-        ' A code that is not listed stands before the first code above it.
-        Assert.False(I10Gem.Read("E11"))
-        Assert.True(I10Gem.GetNextGemLine() And I10Gem.GetNextGemLine())
-        Assert.Equal("E1129", I10Gem.Dx10)
-        Assert.False(I10Gem.Read("Z99") Or I10Gem.GetNextGemLine())
+        Map.ICD10Code = "A0101"
+        Assert.Equal({"A0101 [0020]"}, Groups())
+        Map.ICD10Code = "E11"
+        Assert.Equal({"E1121 [25040]", "E1129 [25040]", "E1165 [25080]", "E119 [25000]", "E11A [25000]"}, Groups())
+        Map.ICD10Code = "Z99"
+        Assert.Empty(Groups())
     End Sub
 
     <Fact>
