@@ -69,8 +69,6 @@ Public Class frmChgTicketReport
         cmdCancel.Enabled = False
 
         CurrYear = cboYear.SelectedItem
-        Dg10.SelectedYear = CurrYear
-        I10Gem.SelectedYear = CurrYear
         Dim cd_reader As New System.IO.StreamReader(DataPath & cboTickets.SelectedItem.ToString)
         While Not cd_reader.EndOfStream
             Dim line As String = cd_reader.ReadLine()
@@ -104,6 +102,8 @@ Public Class frmChgTicketReport
 
         ' Must run before the loop, because seven-character codes are checked only against
         ' DX10Descs for the chosen year.
+        Dg10.SelectedYear = CurrYear
+        I10Gem.SelectedYear = CurrYear
         LoadDescriptions(CurrYear)
 
         ' The port number in the name gives each port its own report file.

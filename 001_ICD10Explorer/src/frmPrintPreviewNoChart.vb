@@ -501,8 +501,8 @@ Public Class frmPrintPreviewNoChart
         End If
         PrtY = 0.0!
 
-        ' The page number given to the heading is the zero-based combo index.
-        PrtHeader.Page = cboPage.SelectedIndex
+        ' The combo index is zero-based and the heading's page number one-based.
+        PrtHeader.Page = cboPage.SelectedIndex + 1
         If Pieces(0).Substring(0, 2) <> "^F" Then
             Print_Heading(gbm, PrtHeader, Landscape, False)
         End If
@@ -876,8 +876,8 @@ Public Class frmPrintPreviewNoChart
         PrtHeader.DelimitedData = Pieces(0)
         FirstLine = Val(Pieces(1))
         LastLine = Val(Pieces(2))
-        ' The heading page number is zero-based, as in ShowPage.
-        PrtHeader.Page = NextPage
+        ' The heading page number is one-based, as in ShowPage.
+        PrtHeader.Page = NextPage + 1
         NextPage += 1
 
         PrtFontSize = SetPrinterFontSize(e.Graphics, _

@@ -68,4 +68,23 @@ Public Class ReportTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub ATicketWithoutICD10CodesLeavesTheYearShownInForce()
+        Dim f As frmMain = StartMain()
+        Dim Report As New frmChgTicketReport With {.CurrYear = f.CurrYear}
+
+        File.WriteAllText(General.DataPath & "Lab.ctk", "[Ticket]" & vbCrLf & "[CPT]" & vbCrLf & "80053" & vbTab & "1" & vbCrLf)
+        Report.Show()
+        Report.cboTickets.SelectedItem = "Lab.ctk"
+        Report.cboYear.SelectedItem = 2026
+        CloseBoxes(Sub() Raise(Report.cmdOk, "OnClick", EventArgs.Empty))
+        File.Delete(General.DataPath & "Lab.ctk")
+        Raise(Report.cmdCancel, "OnClick", EventArgs.Empty)
+        Assert.Equal("No ICD-10 Diagnosis Codes Found: This Charge Ticket format does not contain any ICD-10 diagnosis codes.", LastBox)
+        ClickNode(f.tvwNew, "E11.A ")
+        Assert.StartsWith("Type 2 diabetes mellitus without complications in remission", f.rtfNew.Text)
+        Report.Dispose()
+        f.Close()
+    End Sub
+
 End Class

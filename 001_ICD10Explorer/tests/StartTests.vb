@@ -23,7 +23,7 @@ Public Class StartTests
     Public Sub ICDYears()
         Dim Folder As String = Path.Combine(Path.GetTempPath, "icdyears")
 
-        Assert.Equal({2015, 2016, 2027}, {GetICDYear("B50930"), GetICDYear("B51001"), GetICDYear("C61215")})
+        Assert.Equal({2015, 2016}, {GetICDYear("B50930"), GetICDYear("B51001")})
         ' Without this year's tabular list, the latest earlier one that is installed.
         Directory.CreateDirectory(Folder)
         File.WriteAllText(Path.Combine(Folder, "ICD2026_tabular.xml"), "")

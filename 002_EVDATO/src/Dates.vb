@@ -432,8 +432,9 @@ Public Class Dates
                 End If
 
 
-            ' Leading 0, 10, 11 or 12 mean MMDDYY; leading 2-9 or 13 mean MDYYYY. Example: 352015
-            ' is 03/05/2015, 132015 is 01/03/2015.
+            ' Leading 0, 10, 11 or 12 mean MMDDYY; leading 2-9 or 13 mean MDYYYY; leading 14-19 mean
+            ' MDYYYY when 18-20 follow, else MMDDYY. Example: 352015 is 03/05/2015, 132015 is
+            ' 01/03/2015, 192026 is 01/09/2026.
             Case 6
 
                 TestMid = S.Substring(0, 1)
@@ -473,7 +474,10 @@ Public Class Dates
                                             M = S.Substring(0, 2)
                                             D = S.Substring(2, 2)
                                             Y = S.Substring(4, 2)
-
+                                        Else
+                                            M = S.Substring(0, 1)
+                                            D = S.Substring(1, 1)
+                                            Y = S.Substring(2, 4)
                                         End If
                                     End If
                                 End If

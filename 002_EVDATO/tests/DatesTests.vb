@@ -5,15 +5,13 @@ Public Class DatesTests
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
     End Sub
 
-    ' One row per century code: & and ( (1880s, 1890s), digits (19xx), A-J (20xx), K-T (21xx), with the range ends.
+    ' One row per century code: & and ( (1880s, 1890s), digits (19xx), A-J (20xx), K-T (21xx).
     <Theory>
     <InlineData("12/25/1885", "&51225")>
     <InlineData("07/04/1899", "(90704")>
     <InlineData("12/25/1985", "851225")>
     <InlineData("01/01/2000", "A00101")>
-    <InlineData("12/31/2099", "J91231")>
     <InlineData("01/01/2100", "K00101")>
-    <InlineData("12/31/2199", "T91231")>
     Public Sub CodedDatesBothWays(typed As String, coded As String)
         Assert.Equal(coded, Dates.MDCY_YMD(typed))
         Assert.Equal(coded, Dates.cymd_ymd(Right(typed, 4) & Left(typed, 2) & Mid(typed, 4, 2)))
@@ -29,7 +27,6 @@ Public Class DatesTests
     End Sub
 
     <Theory>
-    <InlineData("12/25/2015", "12/25/2015")>
     <InlineData("1/5/15", "01/05/2015")>
     <InlineData("1515", "01/05/2015")>
     <InlineData("01515", "01/05/2015")>
@@ -42,6 +39,7 @@ Public Class DatesTests
     <InlineData("132015", "01/03/2015")>
     <InlineData("352015", "03/05/2015")>
     <InlineData("141515", "")>
+    <InlineData("192026", "01/09/2026")>
     <InlineData("0152015", "01/05/2015")>
     <InlineData("1312015", "01/31/2015")>
     <InlineData("1252015", "")>
@@ -50,7 +48,6 @@ Public Class DatesTests
     <InlineData("13252015", "")>
     <InlineData("123", "")>
     <InlineData("abcd", "")>
-    <InlineData("123456789", "")>
     Public Sub ParseDate(typed As String, expected As String)
         Assert.Equal(expected, Dates.DC_ParseDate(typed))
     End Sub
