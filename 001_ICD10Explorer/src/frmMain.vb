@@ -527,7 +527,7 @@ Partial Public Class frmMain
         Year = GetDefaultYear()
         If sender Is mnuICDYearLast Then Year -= 1
         If sender Is mnuICDYearNext Then Year += 1
-        If Not IO.File.Exists(DataLocation & "ICD" & Year & "_tabular.xml") Then
+        If Not YearInstalled(Year) Then
             MsgBox("ICD year " & Year & " is not installed.", MsgBoxStyle.Exclamation, "ICD Year")
             Exit Sub
         End If

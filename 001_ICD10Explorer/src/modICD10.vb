@@ -36,9 +36,16 @@ Public Module modICD10
 
         Year = GetICDYear(Dates.Date_YMD())
         For X As Integer = Year To 2016 Step -1
-            If File.Exists("ICD" & X & "_tabular.xml") Then Return X
+            If YearInstalled(X) Then Return X
         Next
         Return Year
+    End Function
+
+    ''' <summary>
+    ''' True when the year's tabular list, ICD{yyyy}_tabular.xml, is installed.
+    ''' </summary>
+    Friend Function YearInstalled(ByVal Year As Integer) As Boolean
+        Return File.Exists("ICD" & Year & "_tabular.xml")
     End Function
 
     ''' <summary>
