@@ -56,10 +56,10 @@ Public Class Gem09To10
         Scenarios.Clear()
 
         Cg.Code = cDx09
-        Dim Key As String = cDx09
+        Dim Key As String = cDx09.Replace(".", "")
         I09Gem.Read(Key)
         ' Records for one key are read until the first line whose source code differs from the
-        ' key.
+        ' key, which like the file's codes has no dot.
         Do While I09Gem.GetNextGemLine()
             If I09Gem.Dx09 <> Key.Trim Then Exit Do
             DxCode = New DxCode
@@ -156,7 +156,7 @@ Public Class Gem10To09
             Return cDx10
         End Get
         Set(ByVal value As String)
-            cDx10 = value.Trim
+            cDx10 = value.Replace(".", "").Trim
             ProcessDx10()
         End Set
     End Property
@@ -289,7 +289,7 @@ Public Class I10Gem09
         Dim FilePath As String
         Dim SR As System.IO.StreamReader
         Dim Buffer As String
-        Dim Recs As List(Of String) = Nothing
+        Dim Recs As New List(Of String)
 
         If cSelectedYear = 0 Then cSelectedYear = GetDefaultYear()
 
@@ -302,7 +302,7 @@ Public Class I10Gem09
         ' list. This assumes the file is sorted by that key.
         Do Until SR.EndOfStream
             Buffer = SR.ReadLine
-            FileKey = Buffer.Substring(0, 5).Trim
+            FileKey = Left(Buffer, 5).Trim
             If Key = "" Then
                 Key = FileKey
                 Recs = New List(Of String)
@@ -329,7 +329,7 @@ Public Class I10Gem09
             Dxs.Clear()
         Catch
         End Try
-        Dxs = Nothing
+        Dxs = New Dictionary(Of String, List(Of String))
         FileOpened = False
     End Sub
     Public Function Read(ByVal Key As String) As Boolean

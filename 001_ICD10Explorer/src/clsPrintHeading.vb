@@ -32,7 +32,7 @@ Public Class clsPrintHeading
             ' The string needs at least nine fields, or indexing throws.
             strArray = Split(value, "^^")
 
-            If strArray(0) = "^*SC" Then SuppressCaptions = True
+            SuppressCaptions = (strArray(0) = "^*SC")
             Title = strArray(1)
             SubTitle = strArray(2)
             Columns1 = strArray(3)

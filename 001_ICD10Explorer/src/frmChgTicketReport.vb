@@ -77,7 +77,7 @@ Public Class frmChgTicketReport
                     line = cd_reader.ReadLine()
                     ' Only the [ICD10] section is read, and it ends at the next section header.
                     If line.StartsWith("[") Then Exit While
-                    Row = Split(line & vbTab, vbTab)
+                    Row = Split(line & vbTab & vbTab, vbTab)
                     ' Dots are dropped so "S72.001" and "S72001" become the same key. After that,
                     ' only the first entry of a duplicate is kept.
                     Row(0) = Row(0).Replace(".", "")
@@ -137,9 +137,9 @@ Public Class frmChgTicketReport
                                     ErrorMessage = "Requires 7th character."
                                 Else
                                     DXCard = FormatICD10(thisrow.Key)
-                                    ' Pads with X up to the seventh position and ends with "?".
-                                    ' For example, a 5-character key gets "XX?" appended.
-                                    DXCard = DXCard & New String("X"c, 7 - thisrow.Key.Length) & "?"
+                                    ' Pads with X up to the sixth position and ends with "?" in the
+                                    ' seventh. For example, a 5-character key gets "X?" appended.
+                                    DXCard = DXCard & New String("X"c, 6 - thisrow.Key.Length) & "?"
                                     ErrorMessage = "Requires 7th character (" & DXCard & ")."
                                 End If
                             End If

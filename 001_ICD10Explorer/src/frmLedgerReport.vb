@@ -240,7 +240,8 @@ Public Class frmLedgerReport
         While SR.EndOfStream = False
             '
             s = SR.ReadLine
-            s = s.Replace(Chr(0), "")
+            ' Padding lets a blank or short line be read like the others.
+            s = s.Replace(Chr(0), "").PadRight(108)
             '
             If s.Substring(0, 1) = "M" Then
                 If s.Substring(107, 1) <> "D" Then
@@ -262,6 +263,7 @@ Public Class frmLedgerReport
                 End If
             End If
         End While
+        SR.Close()
 
     End Sub
 
@@ -303,7 +305,8 @@ Public Class frmLedgerReport
         ' Status stays True unless RunWorkerCompleted reports a cancel or an error.
         RptDxsStatus = True
         bgw.WorkerReportsProgress = True
-        bgw.RunWorkerAsync()
+        ' The worker gets the dates as text, since it may not read the text boxes itself.
+        bgw.RunWorkerAsync(New String() {txtFrom.Text, txtTo.Text})
         ' This loop blocks the UI thread until RunWorkerCompleted clears StillGettingRptDxs.
         ' ProgressChanged and RunWorkerCompleted are raised on the UI thread, so without DoEvents
         ' neither would run and this loop would never end.
@@ -326,9 +329,10 @@ Public Class frmLedgerReport
         Dim FS As IO.FileStream
         Dim LedgerFileInfo As IO.FileInfo
         Dim FileSize As Long
-        ' These dates were validated by cmdOk_Click before the worker starts.
-        Dim DateFrom As Date = CDate(txtFrom.Text)
-        Dim DateTo As Date = CDate(txtTo.Text)
+        ' These dates, handed on by GetDiagnoses, were validated by cmdOk_Click before the worker
+        ' starts.
+        Dim DateFrom As Date = CDate(e.Argument(0))
+        Dim DateTo As Date = CDate(e.Argument(1))
         Dim SR As IO.StreamReader
         Dim Progress As Integer
         Dim PreviousProgress As Integer = 0
@@ -714,7 +718,7 @@ Public Class frmLedgerReport
                 b = True
             End If
             If b = False Then
-                If tempLine.Substring(0, 4).ToUpper = "WITH" Then
+                If General.JLeft(tempLine, 4).ToUpper = "WITH" Then
                     ' For "WITH" lines the first five characters are dropped. The code is then the
                     ' first space-separated word.
                     la2 = Split(tempLine.Substring(5), " ")

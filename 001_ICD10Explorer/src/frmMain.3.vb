@@ -413,6 +413,7 @@ Partial Public Class frmMain
         'Save section
         str = "Section " & section.Range & ". " & section.Desc
         gr = tvw.CreateGraphics()
+        gr.Dispose()
 
         arr = WordwrapText(str, tvw, tnd.Level)
         ndeSection = tnd.Nodes.Add(arr(1))

@@ -307,14 +307,14 @@ Public Class frmPrintPreviewNoChart
                             Pages.Add(Replace(CurrReportHdr, "^*SC", "^*") & "^!^" & CurrFirstLine & _
                                 "^!^" & (BaseLastLine - 1))
                         End If
-                        CurrFirstLine = BaseLastLine + 1
+                        ' The column heading opens the next page, as in prdEntire_PrintPage.
+                        CurrFirstLine = BaseLastLine
                         CurrReportHdr = PrtHeader.DelimitedData
                         CurrOrientation = PrtHeader.SuppressCaptions
                         gbm.Clear(Color.White)
                         Print_Heading(gbm, PrtHeader, Landscape, False)
-                    Else
-                        Print_Heading(gbm, PrtHeader, Landscape, True)
                     End If
+                    Print_Heading(gbm, PrtHeader, Landscape, True)
                 Case "^F"
                     ' Form Feed
                     Pages.Add(CurrReportHdr & "^!^" & CurrFirstLine & _
@@ -329,12 +329,12 @@ Public Class frmPrintPreviewNoChart
                     ' Draw a horizontal line
                     If (PrtY + ReportFont.GetHeight(gbm) * CurrSpacing) < PrtBottom Then
                         gbm.DrawLine(Pens.Black, LM, CInt(PrtY), PageRect.Width - LM, CInt(PrtY))
-                        PrtY += 5.6
+                        PrtY += 4
                     End If
                 Case "^R"
                     ' Change spacing to next line
                     CurrSpacing = Lines(BaseLastLine).Substring(2)
-                Case "W"
+                Case "W^"
                     ' Print word wrapped text
                     Pieces = Split(Lines(BaseLastLine), "^&^")
                     Pieces(3) = Pieces(3).Replace("^^", vbCrLf).Replace("T^A^B", vbTab)
@@ -530,7 +530,7 @@ Public Class frmPrintPreviewNoChart
                     PrtY += 4
                 Case "^R"
                     ' Change spacing to next line
-                Case "W"
+                Case "W^"
                     ' Print word wrapped text
                     Pieces = Split(Lines(I), "^&^")
                     Pieces(3) = Pieces(3).Replace("^^", vbCrLf).Replace("T^A^B", vbTab)
@@ -552,7 +552,6 @@ Public Class frmPrintPreviewNoChart
                     If PrintBold = True Then
                         gbm.DrawString(Lines(I), ReportFont, Brushes.Black, LM + 5, PrtY)
                         PrtY += ReportFont.GetHeight(gbm)
-                        PrintBold = False
                     Else
                         gbm.DrawString(Lines(I), PrtFont, Brushes.Black, LM + 5, PrtY)
                         PrtY += PrtLH
@@ -783,7 +782,7 @@ Public Class frmPrintPreviewNoChart
                 Case "^R"
                     ' Change spacing to next line
                     CurrSpacing = LastLineRead.Substring(2)
-                Case "W"
+                Case "W^"
                     ' Print word wrapped text
                     Pieces = Split(LastLineRead, "^&^")
                     Pieces(3) = Pieces(3).Replace("^^", vbCrLf).Replace("T^A^B", vbTab)
@@ -897,6 +896,8 @@ Public Class frmPrintPreviewNoChart
         For I = FirstLine To LastLine
 
             Select Case (Lines(I) & "  ").Substring(0, 2)
+                Case "^F"
+                    ' Form feed: the printed page is already a new one
                 Case "^H"
                     PrtHeader.DelimitedData = Lines(I)
                     Print_Heading(e.Graphics, PrtHeader, e.PageSettings.Landscape, True)
@@ -909,7 +910,7 @@ Public Class frmPrintPreviewNoChart
                     PrtY += 4
                 Case "^R"
                     ' Change spacing to next line
-                Case "W"
+                Case "W^"
                     ' Print word wrapped text
                     Pieces = Split(Lines(I), "^&^")
                     Pieces(3) = Pieces(3).Replace("^^", vbCrLf).Replace("T^A^B", vbTab)
@@ -959,8 +960,8 @@ Public Class frmPrintPreviewNoChart
         With Me.dlgPrint
             .Document = Me.prdEntire
             .PrinterSettings = prdEntire.PrinterSettings
-            ' Any range other than AllPages, Selection included, goes through the stored page list
-            ' using FromPage and ToPage.
+            ' Any range other than AllPages goes through the stored page list using FromPage and
+            ' ToPage; Selection sets both to the page shown.
             .AllowSelection = True
             .AllowSomePages = True
             .UseEXDialog = True
@@ -978,6 +979,10 @@ Public Class frmPrintPreviewNoChart
             ' 4. Print a page range
             Me.prdPages.DocumentName = "Review Print File"
             Me.prdPages.PrinterSettings = Me.dlgPrint.PrinterSettings
+            If Me.dlgPrint.PrinterSettings.PrintRange = Printing.PrintRange.Selection Then
+                Me.dlgPrint.PrinterSettings.FromPage = cboPage.SelectedIndex + 1
+                Me.dlgPrint.PrinterSettings.ToPage = cboPage.SelectedIndex + 1
+            End If
 
             ' -- Set starting page # (0 based)
             Me.NextPage = Me.dlgPrint.PrinterSettings.FromPage - 1

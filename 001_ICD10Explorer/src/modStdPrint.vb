@@ -49,6 +49,8 @@ Module modStdPrint
         minff = MinimumFontSize
 
         For fSize As Single = maxff To minff Step -ff
+            ' The font of the size tried before is disposed.
+            If fSize < maxff Then PrtFont.Dispose()
             PrtFont = New Font(FontName, fSize)
             ' A row of X's measures a full line, which holds for a monospaced font.
             size = g.MeasureString(New String("X", LineWidth), PrtFont)
@@ -111,15 +113,15 @@ Module modStdPrint
 
             'Draw 2 bar across the report
             If Not HideReportBar Then
-                g.FillRectangle(New SolidBrush(Color.Black), 0 + LM, 0 + TM, PageRect.Width - 2 * LM, ReportBarHeight)
-                g.FillRectangle(New SolidBrush(Color.Black), 0 + LM, PrtBottom, PageRect.Width - 2 * LM, ReportBarHeight)
+                g.FillRectangle(Brushes.Black, 0 + LM, 0 + TM, PageRect.Width - 2 * LM, ReportBarHeight)
+                g.FillRectangle(Brushes.Black, 0 + LM, PrtBottom, PageRect.Width - 2 * LM, ReportBarHeight)
             End If
 
             'Start printing at top + 1
             PrtY = ReportBarHeight + TM + 1
         Else
             PrtY += 5
-            g.FillRectangle(New SolidBrush(Color.Black), 0 + LM, PrtY, PageRect.Width - 2 * LM, PrtY + 5)
+            g.FillRectangle(Brushes.Black, 0 + LM, PrtY, PageRect.Width - 2 * LM, 5)
             PrtY += 6
         End If
 

@@ -2,12 +2,12 @@ Public Class ReportTests
 
     ''' <summary>
     ''' Opens a report from frmMain's menu, lets Fill set its controls, presses Ok and closes the
-    ''' message boxes and the preview, whose failure under Mono (see the README) comes back in
-    ''' Failure; the report's .Prt is read back.
+    ''' message boxes and the preview, whose failure under Mono (see the README) must be the first
+    ''' one, in Failure; the report's .Prt is read back.
     ''' </summary>
     Private Function RunReport(ByVal Menu As ToolStripMenuItem, ByVal Prt As String, ByVal Fill As Action(Of Form)) As String
         Dim Failure As Exception = Nothing
-        Dim Handler As Threading.ThreadExceptionEventHandler = Sub(o, e) Failure = e.Exception
+        Dim Handler As Threading.ThreadExceptionEventHandler = Sub(o, e) If Failure Is Nothing Then Failure = e.Exception
 
         File.Delete(General.DataPath & Prt)
         AddHandler Application.ThreadException, Handler
@@ -16,7 +16,16 @@ Public Class ReportTests
                           Frm.Close()
                       ElseIf CType(Frm.AcceptButton, Button).Enabled Then
                           Fill(Frm)
-                          Frm.BeginInvoke(New Action(Sub() Raise(Frm.AcceptButton, "OnClick", EventArgs.Empty)))
+                          Frm.BeginInvoke(New Action(Sub()
+                                                         Try
+                                                             Raise(Frm.AcceptButton, "OnClick", EventArgs.Empty)
+                                                         Catch ex As Reflection.TargetInvocationException
+                                                             Failure = ex.InnerException
+                                                         End Try
+                                                     End Sub))
+                      ElseIf Failure IsNot Nothing AndAlso Not TypeOf Failure Is NotImplementedException Then
+                          ' The report failed before its preview and left its buttons off.
+                          Frm.Close()
                       End If
                   End Sub, Sub() Raise(Menu, "OnClick", EventArgs.Empty))
         RemoveHandler Application.ThreadException, Handler
@@ -64,7 +73,7 @@ Public Class ReportTests
         Raise(f.mnuICDYearLast, "OnClick", EventArgs.Empty)
         Prt = RunReport(f.mnuRptTicket, "ICD10ExplorerTicketReport1.Prt", Sub(Frm) CType(Frm, frmChgTicketReport).cboTickets.SelectedIndex = 0)
         Assert.Contains("^*^^ICD10 Validation Report^^For Office.ctk^^", Prt)
-        Assert.Equal({"E11 Requires 4th character.", "S72.001 Requires 7th character.", "S72.00 Requires 7th character (S72.00XX?).", "E11.99 Not valid in 2026", " ", "4 problem diagnosis codes detected in this charge ticket.", ""}, Split(Prt, vbCrLf).Skip(2).Select(Function(l) If(l.Length > 70, Left(l, 8).Trim & " " & Mid(l, 71), l)))
+        Assert.Equal({"E11 Requires 4th character.", "S72.001 Requires 7th character.", "S72.00 Requires 7th character (S72.00X?).", "E11.99 Not valid in 2026", "A00 Requires 4th character.", " ", "5 problem diagnosis codes detected in this charge ticket.", ""}, Split(Prt, vbCrLf).Skip(2).Select(Function(l) If(l.Length > 70, Left(l, 8).Trim & " " & Mid(l, 71), l)))
         f.Close()
     End Sub
 

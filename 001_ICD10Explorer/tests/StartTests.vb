@@ -69,6 +69,8 @@ Public Class StartTests
         Assert.Equal({"A0101 [0020]"}, Groups())
         Map.ICD10Code = "E11"
         Assert.Equal({"E1121 [25040]", "E1129 [25040]", "E1165 [25080]", "E119 [25000]", "E11A [25000]"}, Groups())
+        Map.ICD10Code = "E11.29"
+        Assert.Equal({"E1129 [25040]"}, Groups())
         Map.ICD10Code = "Z99"
         Assert.Empty(Groups())
     End Sub
@@ -84,6 +86,11 @@ Public Class StartTests
                      "S72.002A Fracture of unspecified part of neck of left femur, initial encounter for closed fracture", GetFormattedGemData9To10("82000"))
         Assert.Equal("NoDx", GetFormattedGemData9To10("E0009"))
         Assert.Equal("", GetFormattedGemData9To10("9999"))
+        Assert.Equal({"E1129", "N189"}, New Gem09To10 With {.ICD09Code = "250.40"}.ClusterGroups(0).Clusters(0).DxCodes.Select(Function(d) d.Code))
+        ' A closed reader loads its file again on the next lookup, for any year.
+        I09Gem.Close()
+        I09Gem.SelectedYear = 2026
+        Assert.Equal("NoDx", GetFormattedGemData9To10("E0009"))
     End Sub
 
 End Class

@@ -739,17 +739,17 @@ Public Class Dates
 
                 Case 6, 7, 8, 10, 11
 
-                    ' Pads h:mm:ss tt to hh:mm:ss tt so the hour is always the first two
-                    ' characters.
-                    If S.Length = 10 Then S = "0" & S
+                    ' Pads a one-digit hour, as in h:mm tt or h:mm:ss tt, so the hour is always the
+                    ' first two characters.
+                    If S.Substring(1, 1) = ":" Then S = "0" & S
 
                     Res = S.Substring(0, 2) & S.Substring(3, 2)
-                    ' 12 with P stays 12 and 12 without P becomes 00; any other hour with P gains
-                    ' 12. Example: 12:15 AM gives 0015, 09:30 PM gives 2130.
+                    ' 12 with P or without a marker stays 12 and 12 with A becomes 00; any other hour
+                    ' with P gains 12. Example: 12:15 AM gives 0015, 09:30 PM gives 2130.
                     If S.Substring(0, 2) = "12" Then
                         If InStr(S, "P") <> 0 Then
                             Res = "12" & S.Substring(3, 2)
-                        Else
+                        ElseIf InStr(S, "A") <> 0 Then
                             Res = "00" & S.Substring(3, 2)
                         End If
                     Else
@@ -788,8 +788,13 @@ Public Class Dates
                     End If
 
                 Case 5, 6, 7
+                    ' A one-digit hour, as in 930PM, is padded so the hour is the first two
+                    ' characters; 12 with P stays 12 and 12 with A becomes 00, as with a colon.
+                    If Not IsNumeric(S.Substring(3, 1)) Then S = "0" & S
                     Res = Left(S, 4)
-                    If InStr(S, "P") <> 0 Then
+                    If S.Substring(0, 2) = "12" Then
+                        If InStr(S, "A") <> 0 Then Res = "00" & S.Substring(2, 2)
+                    ElseIf InStr(S, "P") <> 0 Then
                         Res = (Val(S.Substring(0, 2)) + 12).ToString & S.Substring(2, 2)
 
                     End If

@@ -129,6 +129,7 @@ Public Class Security
         Dim SecurityFields() As String
         Dim DataValue As String
         Features.Clear()
+        FeaturesLoaded = False
         Try
             FS = New IO.StreamReader(DataPath & "Secu" & PortNumber & ".txt")
         Catch ex As Exception
@@ -136,16 +137,19 @@ Public Class Security
             FeaturesLoaded = True
             Exit Sub
         End Try
-        Do Until FS.EndOfStream
-            DataValue = FS.ReadLine
-            SecurityFields = DataValue.Split(",")
-            NewFeature.Keyword = SecurityFields(0).ToUpper
-            NewFeature.AccessLevel = Val(SecurityFields(1))
-            NewFeature.AccessValue = Val(SecurityFields(2))
-            Features.Add(NewFeature, NewFeature.Keyword)
-        Loop
+        Try
+            Do Until FS.EndOfStream
+                DataValue = FS.ReadLine
+                SecurityFields = DataValue.Split(",")
+                NewFeature.Keyword = SecurityFields(0).ToUpper
+                NewFeature.AccessLevel = Val(SecurityFields(1))
+                NewFeature.AccessValue = Val(SecurityFields(2))
+                Features.Add(NewFeature, NewFeature.Keyword)
+            Loop
+        Finally
+            FS.Close()
+        End Try
         NoSecurity = False
         FeaturesLoaded = True
-        FS.Close()
     End Sub
 End Class

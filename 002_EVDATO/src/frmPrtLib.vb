@@ -49,6 +49,8 @@ Public Class Print
         ' PrintWidth.
         increment = (MaximumFontSize - MinimumFontSize) / 100
         For i = MaximumFontSize To MinimumFontSize Step increment * -1
+            ' The font of the size tried before is disposed.
+            If i < MaximumFontSize Then PrtFont.Dispose()
             PrtFont = New Drawing.Font(FontName, i)
             s = g.MeasureString(New String("X", LineWidth), PrtFont)
             WW = s.Width
@@ -111,12 +113,12 @@ Public Class Print
 
             g.DrawRectangle(Pens.Black, 0 + LM, 0 + TM, PageRect.Width - 2 * LM, PageRect.Height - TM - 1)
             If Not WorkingCopy Then '/*25282*/
-                g.FillRectangle(New SolidBrush(Color.Black), _
+                g.FillRectangle(Brushes.Black, _
                                 0 + LM, _
                                 0 + TM, _
                                 PageRect.Width - 2 * LM, _
                                 ReportBarHeight)
-                g.FillRectangle(New SolidBrush(Color.Black), _
+                g.FillRectangle(Brushes.Black, _
                                 0 + LM, _
                                 PrtBottom, _
                                 PageRect.Width - 2 * LM, _
@@ -126,7 +128,7 @@ Public Class Print
         Else
             'If we are adding an offset, then just print a blackened bar.
             PrtY += 5
-            g.FillRectangle(New SolidBrush(Color.Black), _
+            g.FillRectangle(Brushes.Black, _
                             0 + LM, _
                             PrtY, _
                             PageRect.Width - 2 * LM, _
@@ -379,8 +381,8 @@ Public Class Print
         'take 1 character as the average size for all characters.
         wwFontWidth = g.MeasureString("X", wwFont).Width
 
-        'Change a return character to a space to remove it.
-        wwOriginalText = s.Replace(vbCr, " ").Replace(vbLf, vbLf & " ")
+        'A CR LF pair or a bare LF ends a line; a lone CR becomes a space.
+        wwOriginalText = s.Replace(vbCrLf, vbLf).Replace(vbCr, " ").Replace(vbLf, " " & vbLf & " ")
         wwSplitText = wwOriginalText.Split(" ")
         ' Widths are compared in hundredths of an inch, so g must measure in those units; 3.5
         ' inches gives 350.
@@ -556,11 +558,11 @@ Public Class PrinterHeading
         Set(value As String)
             Dim S() As String
 
-            ' At least nine fields are needed and the Width field must be numeric. A "^*" flag
-            ' leaves SuppressCaptions as it was, and RptDate keeps its value when field 8 is not a
+            ' At least nine fields are needed and the Width field must be numeric. The flag sets
+            ' SuppressCaptions, and RptDate keeps its value when field 8 is not a
             ' date. The date is written and read in the current culture.
             S = Split(value, "^^")
-            If S(0) = "^*SC" Then _SuppressCaptions = True
+            _SuppressCaptions = (S(0) = "^*SC")
             _Title = S(1)
             _SubTitle = S(2)
             _Columns1 = S(3)

@@ -77,12 +77,17 @@ Public Class DatesTests
     <InlineData("12:30 PM", "1230")>
     <InlineData("09:30 PM", "2130")>
     <InlineData("9:30:00 PM", "2130")>
+    <InlineData("9:30 PM", "2130")>
+    <InlineData("12:15:00", "1215")>
     <InlineData("9", "0900")>
     <InlineData("10", "1000")>
     <InlineData("930", "0930")>
     <InlineData("930P", "2130")>
     <InlineData("930A", "0930")>
     <InlineData("1030P", "2230")>
+    <InlineData("1230P", "1230")>
+    <InlineData("1230A", "0030")>
+    <InlineData("930PM", "2130")>
     <InlineData("123456789", "")>
     Public Sub ConvTime(typed As String, expected As String)
         Assert.Equal(expected, Dates.ConvTime(typed))

@@ -73,6 +73,7 @@ Public Class PrintTests
 
     <Theory>
     <InlineData("A" & vbCrLf & vbCrLf & "B", 2, 3)>
+    <InlineData("A" & vbLf & vbLf & "B", 2, 3)>
     <InlineData("", 2, 0)>
     <InlineData("A B", 0.01, 0)>
     Public Sub WordWrapLineBreaksAndLimits(text As String, inches As Single, lines As Integer)
