@@ -537,8 +537,9 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Lists in tvwNew the codes of CurrYear's code file that the year before's lacks. With no
-    ''' file for the year before, the New tab is taken out until a year that has one.
+    ''' Lists in tvwNew the codes of DX10Descs, which ShowYear has just loaded for CurrYear, that
+    ''' the year before's code file lacks. With no file for the year before, the New tab is taken
+    ''' out until a year that has one.
     ''' </summary>
     Private Sub LoadNewCodes()
         Dim OldCodes As Dictionary(Of String, String())
@@ -557,8 +558,8 @@ Partial Public Class frmMain
         End If
         If Not NewTabVisible Then Exit Sub
         OldCodes = ReadCodeFile(DataLocation & DescriptionFile(CurrYear - 1))
-        For Each kvp As KeyValuePair(Of String, String()) In ReadCodeFile(DataLocation & DescriptionFile(CurrYear))
-            If Not OldCodes.ContainsKey(kvp.Key) Then tvwNew.Nodes.Add(FormatICD10(kvp.Key) & " " & kvp.Value(2)).Tag = kvp.Key
+        For Each kvp As KeyValuePair(Of String, String) In DX10Descs
+            If Not OldCodes.ContainsKey(kvp.Key) Then tvwNew.Nodes.Add(FormatICD10(kvp.Key) & " " & GetDx10Desc(kvp.Key)).Tag = kvp.Key
         Next
     End Sub
 
