@@ -26,7 +26,7 @@ Public Class frmPrintPreviewNoChart
     ''' <summary>
     ''' Each entry is one page: the header data, then the first and last indexes into Lines, joined
     ''' by "^!^", e.g. header &amp; "^!^2^!^58". Paginate writes this format, and ShowPage,
-    ''' cmdFind_Click and prtPages_PrintPage split on it, so all of them must agree.
+    ''' cmdFind_Click and prdPages_PrintPage split on it, so all of them must agree.
     ''' </summary>
     Private Pages As New ArrayList
     Private PrtSettings As New PrinterSettings
@@ -228,7 +228,7 @@ Public Class frmPrintPreviewNoChart
 
         ' This is a dry run of the layout. It draws into the off-screen gbm only to advance PrtY
         ' and find where each page breaks, and it records each page's range in Pages. ShowPage and
-        ' prtPages_PrintPage redraw exactly these ranges, so a change to the break rules here
+        ' prdPages_PrintPage redraw exactly these ranges, so a change to the break rules here
         ' moves every page boundary.
         Dim ReportFont As Font
         Dim Pieces() As String
@@ -849,10 +849,10 @@ Public Class frmPrintPreviewNoChart
 
     End Sub
     ' --------------------------------------------------------------
-    ' Procedure.... prtPages_PrintPage
+    ' Procedure.... prdPages_PrintPage
     ' Purpose...... Print a range of pages from the report
     ' --------------------------------------------------------------
-    Private Sub prtPages_PrintPage(ByVal sender As Object, _
+    Private Sub prdPages_PrintPage(ByVal sender As Object, _
                      ByVal e As System.Drawing.Printing.PrintPageEventArgs) _
                        Handles prdPages.PrintPage
 
@@ -1010,10 +1010,10 @@ Public Class frmPrintPreviewNoChart
         cmdPgPrev.Enabled = False
     End Sub
     ' --------------------------------------------------------------
-    ' Procedure.... cmPgLast_Click
+    ' Procedure.... cmdPgLast_Click
     ' Purpose...... Preview last page
     ' --------------------------------------------------------------
-    Private Sub cmPgLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPgLast.Click
+    Private Sub cmdPgLast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPgLast.Click
         cboPage.SelectedIndex = Pages.Count - 1
         cmdPgNext.Enabled = False
     End Sub
