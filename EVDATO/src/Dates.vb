@@ -390,7 +390,7 @@ Public Class Dates
 
         Dim M, D, Y As String
 
-        Dim TestMid As String
+        Dim FirstDigit As String
         M = ""
         D = ""
         Y = ""
@@ -412,11 +412,11 @@ Public Class Dates
             ' other leading 1 gives no result; 2-9 means MDD. Example: 21515 is 02/15/2015.
             Case 5
                 Y = S.Substring(3, 2)
-                TestMid = S.Substring(0, 1)
-                If TestMid = "0" Then
+                FirstDigit = S.Substring(0, 1)
+                If FirstDigit = "0" Then
                     M = S.Substring(0, 2)
                     D = S.Substring(2, 1)
-                ElseIf TestMid = "1" Then
+                ElseIf FirstDigit = "1" Then
                     If S.Substring(1, 1) = "3" Then
                         M = S.Substring(0, 1)
                         D = S.Substring(1, 2)
@@ -437,21 +437,21 @@ Public Class Dates
             ' 01/03/2015, 192026 is 01/09/2026.
             Case 6
 
-                TestMid = S.Substring(0, 1)
+                FirstDigit = S.Substring(0, 1)
 
 
-                If TestMid = "0" Then
+                If FirstDigit = "0" Then
                     M = S.Substring(0, 2)
                     D = S.Substring(2, 2)
                     Y = S.Substring(4, 2)
 
                 Else
-                    If TestMid >= "2" AndAlso TestMid <= "9" Then
+                    If FirstDigit >= "2" AndAlso FirstDigit <= "9" Then
                         M = S.Substring(0, 1)
                         D = S.Substring(1, 1)
                         Y = S.Substring(2, 4)
                     Else
-                        If TestMid = "1" Then
+                        If FirstDigit = "1" Then
                             If S.Substring(1, 1) = "0" Then
                                 M = S.Substring(0, 2)
                                 D = S.Substring(2, 2)
@@ -620,7 +620,7 @@ Public Class Dates
         End If
 
         ' Find first Alpha character
-        Dim zTimeMeridiem As String = ""
+        Dim Meridiem As String = ""
 
         ' A meridiem letter cuts the string there, so 930p leaves 930. A letter in first position
         ' leaves the string whole.
@@ -628,10 +628,10 @@ Public Class Dates
         If (Pos = Nothing) Then
             Pos = InStr(1, S, "p", CompareMethod.Text)
             If (Pos <> Nothing) Then
-                zTimeMeridiem = "pm"
+                Meridiem = "pm"
             End If
         Else
-            zTimeMeridiem = "am"
+            Meridiem = "am"
         End If
 
         If Pos > 1 Then S = Left(S, Pos - 1)
@@ -666,45 +666,45 @@ Public Class Dates
                 Return ""
         End Select
         'if Meridiem was not set above, force it to "am" (for 11:pp), or "pm" (for 12:pp)
-        If zTimeMeridiem = "" And CInt(Hour) < 13 Then
-            zTimeMeridiem = "pm"
+        If Meridiem = "" And CInt(Hour) < 13 Then
+            Meridiem = "pm"
 
             Dim PMHour As Integer = CInt(Hour)
             If PMHour > 6 And PMHour < 12 Then
-                zTimeMeridiem = "am"
+                Meridiem = "am"
 
             End If
         End If
 
-        SS_24 = Hour & ":" & Min & " " & zTimeMeridiem
+        SS_24 = Hour & ":" & Min & " " & Meridiem
 
         If IsDate(SS_24) = False Then Return ""
 
         Dim T_24 As DateTime = CDate(SS_24)
 
         'Temp variable for output time string
-        Dim zTimeString As String
+        Dim TimeString As String
 
         Select Case OutputFormat
 
 
             Case OutputTimeFormat.otfHH_MMA
                 ' The t specifier gives only the first letter of the designator, as in 09:30P.
-                zTimeString = T_24.ToString("hh:mmt")
+                TimeString = T_24.ToString("hh:mmt")
 
             Case OutputTimeFormat.otfHH_MM
-                zTimeString = T_24.ToString("HH:mm")
+                TimeString = T_24.ToString("HH:mm")
 
             Case OutputTimeFormat.otfHH_MM_AM ' Display as xx:xx AM or xx:xx PM
-                zTimeString = T_24.ToString("hh:mm tt")
+                TimeString = T_24.ToString("hh:mm tt")
 
             Case Else
                 'Default to HH:MMA
-                zTimeString = T_24.ToString("hh:mmt")
+                TimeString = T_24.ToString("hh:mmt")
 
         End Select
 
-        Return zTimeString
+        Return TimeString
 
     End Function
 

@@ -22,7 +22,7 @@ Public Class Print
     Public Shared PageRect As Rectangle
     Private Shared mReportDate As Date
     Private Shared WorkingCopy As Boolean '/*25282*/
-    Private Shared ConvertLettersToNumbers As Boolean '/*25073*/
+    Private Shared StationFileRead As Boolean '/*25073*/
 
     ''' <summary>
     ''' PrintWidth must be in the units g.MeasureString returns. A string of LineWidth "X"
@@ -81,14 +81,14 @@ Public Class Print
         Dim BottomOfHeadingBox As Single
         Dim TitleFont As New Drawing.Font("Arial Black", 11, FontStyle.Bold Or FontStyle.Italic)
         Dim TitleHeight As Single
-        Dim increment As Single
+        Dim TitleSize As Single
 
         ' The station file is read only once per process, using the PracNo of the first heading.
         ' The flag is set before the read so a missing, empty or short file is not retried.
         ' WorkingCopy is true when the 67th character of the first line is "Y"; a first line under
         ' 67 characters gives False.
-        If Not ConvertLettersToNumbers Then '/*25073*/
-            ConvertLettersToNumbers = True
+        If Not StationFileRead Then '/*25073*/
+            StationFileRead = True
             Try
                 Dim SR As New IO.StreamReader(DataPath & "cnfg" & PrtHeader.PracNo & ".txt") '/*25282*/
                 Dim Source As String = SR.ReadLine
@@ -141,31 +141,31 @@ Public Class Print
         PrtFont = New Drawing.Font("Courier New", PrtFontSize, FontStyle.Regular)
 
         Dim wwS As SizeF
-        Dim TidS As String
+        Dim HeadingText As String
         Dim left As Single = 0
         Dim right As Single = 0
         ' left and right reserve room for the date and page texts so the title is centred between
         ' them. With offset both stay 0 and the title is centred on the full width.
         If Not offset Then
-            TidS = "Page: " & PrtHeader.Page
-            wwS = g.MeasureString(TidS, PrtFont)
+            HeadingText = "Page: " & PrtHeader.Page
+            wwS = g.MeasureString(HeadingText, PrtFont)
             right = LM + VERTRES + wwS.Width
-            TidS = "Date    : " & PrtHeader.RptDate.ToString("MM/dd/yyyy")
-            wwS = g.MeasureString(TidS, PrtFont)
+            HeadingText = "Date    : " & PrtHeader.RptDate.ToString("MM/dd/yyyy")
+            wwS = g.MeasureString(HeadingText, PrtFont)
             left = LM + 5 + wwS.Width
         End If
 
         ' A 10 point body starts the title at 12 points, or 14 in landscape; an 8 point body gives
         ' 9.6, raised to 11.
-        increment = If(Landscape, PrtFontSize * 1.4, PrtFontSize * 1.2)
-        If increment < 11 Then increment = 11
+        TitleSize = If(Landscape, PrtFontSize * 1.4, PrtFontSize * 1.2)
+        If TitleSize < 11 Then TitleSize = 11
 
         'Decrease the size of the title font until it fits in the available space.
         Do
-            TitleFont = New Drawing.Font("Arial Black", increment, FontStyle.Bold Or FontStyle.Italic)
+            TitleFont = New Drawing.Font("Arial Black", TitleSize, FontStyle.Bold Or FontStyle.Italic)
             wwS = g.MeasureString(PrtHeader.Title, TitleFont)
             If wwS.Width <= PageRect.Width - left - right - (g.MeasureString("    X", TitleFont).Width - g.MeasureString("X", PrtFont).Width) Then Exit Do
-            increment *= 0.9
+            TitleSize *= 0.9
         Loop
 
         With PrtHeader
@@ -182,8 +182,8 @@ Public Class Print
                 'fit within the width of the report.  If not, make the font size smaller.
                 'I'm giving my self a 10% space around the stuff, so I am shrinking it
                 'to 90% of the width.
-                increment = CInt(If(Landscape, PrtFontSize * 1.2, increment * 0.83))
-                TitleFont = New Drawing.Font(TitleFont.FontFamily.Name, increment, TitleFont.Style)
+                TitleSize = CInt(If(Landscape, PrtFontSize * 1.2, TitleSize * 0.83))
+                TitleFont = New Drawing.Font(TitleFont.FontFamily.Name, TitleSize, TitleFont.Style)
                 wwS = g.MeasureString(If(.SubTitle = "", "X", .SubTitle), TitleFont)
                 g.DrawString(.SubTitle, _
                                 TitleFont, _
@@ -196,11 +196,11 @@ Public Class Print
             If Not offset Then
                 'If we are not adding an offset, then draw in the page and date
                 'numbers.
-                TidS = "Page: " & PrtHeader.Page
+                HeadingText = "Page: " & PrtHeader.Page
                 ' Centres the page and date line vertically on the title line; PrtY is later reset
                 ' from BottomOfHeadingBox.
                 PrtY += (TitleHeight - PrtFont.GetHeight(g)) / 2
-                g.DrawString(TidS, PrtFont, Brushes.Black, New PointF(PageRect.Width - g.MeasureString(TidS, PrtFont).Width - 2 * LM, PrtY))
+                g.DrawString(HeadingText, PrtFont, Brushes.Black, New PointF(PageRect.Width - g.MeasureString(HeadingText, PrtFont).Width - 2 * LM, PrtY))
                 g.DrawString("Date    : " & PrtHeader.RptDate.ToString("MM/dd/yyyy"), PrtFont, Brushes.Black, New PointF(LM + 5, PrtY))
                 PrtY += PrtLH
                 g.DrawString("Practice: " & PrtHeader.PracNo, PrtFont, Brushes.Black, New PointF(LM + 5, PrtY))

@@ -233,8 +233,8 @@ Public Class Gem10To09
         ' 3 codes give 6 clusters.
         For Each DxCode1 As DxCode In sc.ChoiceLists.Item(ChoiceList(Level)).DxCodes
             Cluster = New Cluster
-            For Each Dxcode2 As DxCode In SoFar.DxCodes
-                Cluster.DxCodes.Add(Dxcode2)
+            For Each DxCode2 As DxCode In SoFar.DxCodes
+                Cluster.DxCodes.Add(DxCode2)
             Next
             Cluster.DxCodes.Add(DxCode1)
             If Level < sc.ChoiceLists.Count - 1 Then

@@ -69,12 +69,12 @@ Public Class frmChgTicketReport
         cmdCancel.Enabled = False
 
         CurrYear = cboYear.SelectedItem
-        Dim cd_reader As New System.IO.StreamReader(DataPath & cboTickets.SelectedItem.ToString)
-        While Not cd_reader.EndOfStream
-            Dim line As String = cd_reader.ReadLine()
+        Dim TicketReader As New System.IO.StreamReader(DataPath & cboTickets.SelectedItem.ToString)
+        While Not TicketReader.EndOfStream
+            Dim line As String = TicketReader.ReadLine()
             If line = "[ICD10]" Then
-                While Not cd_reader.EndOfStream
-                    line = cd_reader.ReadLine()
+                While Not TicketReader.EndOfStream
+                    line = TicketReader.ReadLine()
                     ' Only the [ICD10] section is read, and it ends at the next section header.
                     If line.StartsWith("[") Then Exit While
                     Row = Split(line & vbTab & vbTab, vbTab)
@@ -91,8 +91,8 @@ Public Class frmChgTicketReport
             End If
         End While
 
-        cd_reader.Close()
-        cd_reader.Dispose()
+        TicketReader.Close()
+        TicketReader.Dispose()
         If ChargeDxs.Count = 0 Then
             MessageBox.Show("This Charge Ticket format does not contain any ICD-10 diagnosis codes.", "No ICD-10 Diagnosis Codes Found", MessageBoxButtons.OK)
             cmdOk.Enabled = True

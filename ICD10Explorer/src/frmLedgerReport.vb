@@ -321,8 +321,8 @@ Public Class frmLedgerReport
 
     Private Sub bgw_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgw.DoWork
 
-        Dim Code As String
-        Dim BadCodeCount As Long = 0
+        Dim Account As String
+        Dim CharactersRead As Long = 0
         Dim DxAcct As New List(Of String)
         Dim RptDx As RptDx
         Dim Codes(3) As String
@@ -380,10 +380,9 @@ Public Class frmLedgerReport
             S = SR.ReadLine()
             DebugBadRcpl = S
 
-            ' Despite its name, BadCodeCount is the running count of characters read. It drives
-            ' the progress percentage only. Line terminators are not counted, so the total stays
-            ' below FileSize.
-            BadCodeCount += S.Length
+            ' CharactersRead drives the progress percentage only. Line terminators are not counted,
+            ' so the total stays below FileSize.
+            CharactersRead += S.Length
             S = S.Replace(Chr(0), "")
 
             ' Shorter lines are skipped entirely, including the progress update. The longest field
@@ -392,7 +391,7 @@ Public Class frmLedgerReport
 
                 ' Progress is the characters read as a percentage of the file length. For example,
                 ' 125,000 of 500,000 gives 25.
-                Progress = Int(BadCodeCount / FileSize * 100)
+                Progress = Int(CharactersRead / FileSize * 100)
                 ' A percentage is reported only when it changes, which keeps UI updates to about
                 ' one hundred per run.
                 If Progress < 101 And Progress <> PreviousProgress Then
@@ -410,7 +409,7 @@ Public Class frmLedgerReport
 
                         'This record is from a selected doctor.  Get the account number
                         'and if not already gotten, get the diagnosis code(s).
-                        Code = S.Substring(0, 6)
+                        Account = S.Substring(0, 6)
 
                         'Parse the date and see if it is within the date range.  If so,
                         'get the dxs.
@@ -448,10 +447,10 @@ Public Class frmLedgerReport
                                         ' with code "4019" is keyed "0001234019" in DxAcct.
                                         If RptDxs.ContainsKey(Codes(ictr)) = True Then
                                             'Count each account only once per diagnosis code
-                                            If DxAcct.Contains(Code & Codes(ictr)) = False Then
+                                            If DxAcct.Contains(Account & Codes(ictr)) = False Then
                                                 RptDx = RptDxs(Codes(ictr))
                                                 RptDx.Count += 1
-                                                DxAcct.Add(Code & Codes(ictr))
+                                                DxAcct.Add(Account & Codes(ictr))
                                             End If
                                             'Update the most recent date if necessary
                                             If ServDate > RptDxs(Codes(ictr)).MostRecent Then
@@ -468,7 +467,7 @@ Public Class frmLedgerReport
                                                 RptDx.ICD10 = True
                                             End If
                                             RptDxs.Add(Codes(ictr), RptDx)
-                                            DxAcct.Add(Code & Codes(ictr))
+                                            DxAcct.Add(Account & Codes(ictr))
                                         End If
                                     Next
 
@@ -696,39 +695,39 @@ Public Class frmLedgerReport
 
     Private Sub SaveICD10Codes(ByVal GemData As String)
 
-        Dim b As Boolean
-        Dim la1() As String
-        Dim la2() As String
+        Dim NoCode As Boolean
+        Dim GemLines() As String
+        Dim Words() As String
         Dim ictr As Integer
-        Dim tempLine As String = ""
+        Dim GemLine As String = ""
 
-        la1 = Split(GemData, vbNewLine)
-        For ictr = 0 To la1.Count - 1
-            tempLine = la1(ictr)
-            b = False
+        GemLines = Split(GemData, vbNewLine)
+        For ictr = 0 To GemLines.Count - 1
+            GemLine = GemLines(ictr)
+            NoCode = False
             ' Lines starting with "OR" or "(EXACT MATCH)", and lines shorter than three
             ' characters, hold no code.
-            If tempLine.Length >= 2 AndAlso tempLine.Substring(0, 2).ToUpper = "OR" Then
-                b = True
+            If GemLine.Length >= 2 AndAlso GemLine.Substring(0, 2).ToUpper = "OR" Then
+                NoCode = True
             End If
-            If tempLine.Length >= 13 AndAlso tempLine.Substring(0, 13).ToUpper = "(EXACT MATCH)" Then
-                b = True
+            If GemLine.Length >= 13 AndAlso GemLine.Substring(0, 13).ToUpper = "(EXACT MATCH)" Then
+                NoCode = True
             End If
-            If tempLine.Length < 3 Then
-                b = True
+            If GemLine.Length < 3 Then
+                NoCode = True
             End If
-            If b = False Then
-                If General.JLeft(tempLine, 4).ToUpper = "WITH" Then
+            If NoCode = False Then
+                If General.JLeft(GemLine, 4).ToUpper = "WITH" Then
                     ' For "WITH" lines the first five characters are dropped. The code is then the
                     ' first space-separated word.
-                    la2 = Split(tempLine.Substring(5), " ")
+                    Words = Split(GemLine.Substring(5), " ")
                 Else
-                    la2 = Split(tempLine, " ")
+                    Words = Split(GemLine, " ")
                 End If
-                la2(0) = Dg10.AdjustedCode(la2(0))
+                Words(0) = Dg10.AdjustedCode(Words(0))
                 ' Each adjusted code is kept only once.
-                If Not Me.Dx10s.Contains(la2(0)) Then
-                    Me.Dx10s.Add(la2(0))
+                If Not Me.Dx10s.Contains(Words(0)) Then
+                    Me.Dx10s.Add(Words(0))
                 End If
             End If
         Next

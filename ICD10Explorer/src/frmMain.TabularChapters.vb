@@ -10,18 +10,18 @@ Partial Public Class frmMain
     ''' of each heading.
     ''' </summary>
     Private Sub AddTabularNotes()
-        Dim fontItalic As Font
+        Dim fontBold As Font
         Dim ndeNew As TreeNode
         Dim ndeInstr As TreeNode = Nothing
         Dim ndeHeading As TreeNode
         Dim arr As Collection
         Dim i As Integer
 
-        fontItalic = New Font(tvwAlpha.Font, FontStyle.Bold)
+        fontBold = New Font(tvwAlpha.Font, FontStyle.Bold)
 
         'Conventions
         ndeInstr = tvwTab.Nodes.Add("Instructional Notations.     ")
-        ndeInstr.NodeFont = fontItalic
+        ndeInstr.NodeFont = fontBold
 
         'Includes
         ndeHeading = ndeInstr.Nodes.Add("Includes:")
@@ -174,12 +174,12 @@ Partial Public Class frmMain
     Private Sub ProcessSection(ByVal xr As XmlTextReader, ByVal Chapter As ICD10Chapter)
         Dim ndeSection As New ICD10Section
         Dim tmpdesc As String
-        Dim InvalidChar As Integer
+        Dim RangeWidth As Integer
 
         'Get the range from the section id attribute
         ndeSection.Range = xr.GetAttribute("id")
         'The range is displayed along with 2 spaces as part of the description but we don't want to always display
-        InvalidChar = ndeSection.Range.Length + 2
+        RangeWidth = ndeSection.Range.Length + 2
         'Get the chapter number
         ndeSection.ChapterNumber = Chapter.Number
         'This key is for sorting
@@ -198,9 +198,9 @@ Partial Public Class frmMain
                         Case "DESC"
                             xr.Read()
                             tmpdesc = xr.Value
-                            ' The description must be at least InvalidChar characters long, or
+                            ' The description must be at least RangeWidth characters long, or
                             ' Substring throws.
-                            ndeSection.Desc = tmpdesc.Substring(0, tmpdesc.Length - InvalidChar)
+                            ndeSection.Desc = tmpdesc.Substring(0, tmpdesc.Length - RangeWidth)
                         Case "DIAG"
                             ProcessDiag(xr, ndeSection)
                         Case "INCLUDES"
@@ -312,7 +312,7 @@ Partial Public Class frmMain
     ''' element's start tag.
     ''' </summary>
     Private Function GetNotes(ByVal xr As XmlTextReader) As String
-        Dim str As String = xr.Name
+        Dim ElementName As String = xr.Name
         Dim notes As String = ""
 
 
@@ -321,7 +321,7 @@ Partial Public Class frmMain
             xr.Read()
             ' This is compared case-sensitively with the start tag's name, so the loop ends at the
             ' matching end tag. Text nodes have an empty Name and never end it.
-            If xr.Name = str Then Exit Do
+            If xr.Name = ElementName Then Exit Do
 
             Select Case xr.NodeType
                 Case XmlNodeType.Text

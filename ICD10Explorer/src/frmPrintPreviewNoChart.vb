@@ -153,7 +153,7 @@ Public Class frmPrintPreviewNoChart
                      ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' -- Restore position and size of window
-        Dim sglPos() As String
+        Dim Fields() As String
         Dim hdc As IntPtr
         Dim PageCount As Integer
         Dim sr As StreamReader
@@ -166,9 +166,9 @@ Public Class frmPrintPreviewNoChart
                                                Me.Width & ":" & Me.Height)
         ' Padding with ":::" guarantees at least four elements, so indexes 0 to 3 exist even when
         ' the stored value has fewer fields.
-        sglPos = Split(lastPos & ":::", ":")
-        Me.Location = New Point(sglPos(0), sglPos(1))
-        Me.Size = New Size(sglPos(2), sglPos(3))
+        Fields = Split(lastPos & ":::", ":")
+        Me.Location = New Point(Fields(0), Fields(1))
+        Me.Size = New Size(Fields(2), Fields(3))
 
         picView.Top = 0
         picView.Left = 0
@@ -182,10 +182,10 @@ Public Class frmPrintPreviewNoChart
         sr.Dispose()
         ' Only the text before the first "^^@" + CRLF marker becomes report lines; anything after
         ' it is ignored.
-        sglPos = Split(Contents, "^^@" & vbCrLf, , CompareMethod.Binary)
+        Fields = Split(Contents, "^^@" & vbCrLf, , CompareMethod.Binary)
         ' Lines are split on CRLF only, so a file with bare LF line ends would come through as a
         ' single line.
-        Lines = Split(sglPos(0), vbCrLf)
+        Lines = Split(Fields(0), vbCrLf)
         ' Skip extra CRLF block at end of file (IT IS IMPORTNANT to have the lines as represented)
         PrtHeader = New PrinterHeading
         ' Lines(1) holds the report header and Lines(0) is expected to be blank, the same layout
@@ -235,7 +235,7 @@ Public Class frmPrintPreviewNoChart
         Dim CurrFirstLine As Integer
         Dim CurrReportHdr As String
         Dim CurrWidth As Integer
-        Dim CurrOrientation As Boolean
+        Dim CurrSuppressCaptions As Boolean
         Dim BaseLastLine As Integer
         Dim CurrSpacing As Integer = 1
         Dim CurrLastLine As Integer
@@ -246,7 +246,7 @@ Public Class frmPrintPreviewNoChart
         CurrFirstLine = 2
         BaseLastLine = 2
         CurrLastLine = 0
-        CurrOrientation = False
+        CurrSuppressCaptions = False
 
         gbm.Clear(Color.White)
 
@@ -255,7 +255,7 @@ Public Class frmPrintPreviewNoChart
         Print_Heading(gbm, PrtHeader, Landscape, False)
         CurrReportHdr = PrtHeader.DelimitedData
         CurrWidth = PrtHeader.Width
-        CurrOrientation = PrtHeader.SuppressCaptions
+        CurrSuppressCaptions = PrtHeader.SuppressCaptions
         ' When this loop finishes, BaseLastLine equals UBound(Lines) + 1, which the remainder
         ' check after the loop compares against.
         For BaseLastLine = 2 To UBound(Lines)
@@ -263,7 +263,7 @@ Public Class frmPrintPreviewNoChart
                 Case "^*"
                     ' Change in report header
                     PrtHeader.DelimitedData = Lines(BaseLastLine)
-                    If CurrOrientation Then
+                    If CurrSuppressCaptions Then
                         ' When SuppressCaptions is true, the header is stored unchanged; otherwise
                         ' "^*SC" is rewritten to "^*" first. Each page keeps its own header, and
                         ' that stored header, not the current one, is what gets redrawn later.
@@ -280,7 +280,7 @@ Public Class frmPrintPreviewNoChart
                     CurrFirstLine = BaseLastLine + 1
 
                     CurrReportHdr = PrtHeader.DelimitedData
-                    CurrOrientation = PrtHeader.SuppressCaptions
+                    CurrSuppressCaptions = PrtHeader.SuppressCaptions
 
                     If PrtHeader.Width <> CurrWidth Then
                         ResizePicture(picView, True)
@@ -299,10 +299,10 @@ Public Class frmPrintPreviewNoChart
                     ' paths break before a heading under the same condition.
                     If (PrtY + (PrtLH * 15)) > PrtBottom Then
                         ' Not enough room left for the column heading and one line
-                        If CurrOrientation Then
+                        If CurrSuppressCaptions Then
                             Pages.Add(CurrReportHdr & "^!^" & CurrFirstLine & _
                                 "^!^" & (BaseLastLine - 1))
-                            CurrOrientation = False
+                            CurrSuppressCaptions = False
                         Else
                             Pages.Add(Replace(CurrReportHdr, "^*SC", "^*") & "^!^" & CurrFirstLine & _
                                 "^!^" & (BaseLastLine - 1))
@@ -310,7 +310,7 @@ Public Class frmPrintPreviewNoChart
                         ' The column heading opens the next page, as in prdEntire_PrintPage.
                         CurrFirstLine = BaseLastLine
                         CurrReportHdr = PrtHeader.DelimitedData
-                        CurrOrientation = PrtHeader.SuppressCaptions
+                        CurrSuppressCaptions = PrtHeader.SuppressCaptions
                         gbm.Clear(Color.White)
                         Print_Heading(gbm, PrtHeader, Landscape, False)
                     End If
@@ -347,10 +347,10 @@ Public Class frmPrintPreviewNoChart
 
                         If (PrtY + (ReportFont.GetHeight(gbm) * tempSpacing)) > (PrtBottom) Then
                             ' Not enough room to print the entire next line
-                            If CurrOrientation Then
+                            If CurrSuppressCaptions Then
                                 Pages.Add(CurrReportHdr & "^!^" & CurrFirstLine & _
                                     "^!^" & (BaseLastLine - 2))
-                                CurrOrientation = False
+                                CurrSuppressCaptions = False
                             Else
                                 Pages.Add(Replace(CurrReportHdr, "^*SC", "^*") & "^!^" & CurrFirstLine & _
                                     "^!^" & (BaseLastLine - 2))
@@ -370,10 +370,10 @@ Public Class frmPrintPreviewNoChart
 
                         If (PrtY + (PrtLH * tempSpacing)) > (PrtBottom) Then
                             ' Not enough room to print the entire next line
-                            If CurrOrientation Then
+                            If CurrSuppressCaptions Then
                                 Pages.Add(CurrReportHdr & "^!^" & CurrFirstLine & _
                                     "^!^" & (BaseLastLine - 1))
-                                CurrOrientation = False
+                                CurrSuppressCaptions = False
                             Else
                                 Pages.Add(Replace(CurrReportHdr, "^*SC", "^*") & "^!^" & CurrFirstLine & _
                                     "^!^" & (BaseLastLine - 1))
@@ -392,13 +392,13 @@ Public Class frmPrintPreviewNoChart
                     If PrintBold = True Then
                         If (PrtY + (ReportFont.GetHeight(gbm) * CurrSpacing)) > (PrtBottom) Then
                             ' Scrolled past the bottom. Begin a new page
-                            If CurrOrientation Then
+                            If CurrSuppressCaptions Then
                                 ' The page ends two lines back so the "^B" marker just before this
                                 ' line moves to the next page with it; CurrFirstLine then points
                                 ' at the marker.
                                 Pages.Add(CurrReportHdr & "^!^" & CurrFirstLine & _
                                     "^!^" & (BaseLastLine - 2))
-                                CurrOrientation = False
+                                CurrSuppressCaptions = False
                             Else
                                 ' NOTE: 2/17/2016
                                 ' Special anti-watermarking logic
@@ -416,12 +416,12 @@ Public Class frmPrintPreviewNoChart
                     Else
                         If (PrtY + (PrtLH * CurrSpacing)) > (PrtBottom) Then
                             ' Scrolled past the bottom. Begin a new page
-                            If CurrOrientation Then
+                            If CurrSuppressCaptions Then
                                 ' A non-bold break ends the page at the previous line, and the
                                 ' current line opens the next page.
                                 Pages.Add(CurrReportHdr & "^!^" & CurrFirstLine & _
                                     "^!^" & (BaseLastLine - 1))
-                                CurrOrientation = False
+                                CurrSuppressCaptions = False
                             Else
                                 ' NOTE: 2/17/2016
                                 ' Special anti-watermarking logic
@@ -448,13 +448,13 @@ Public Class frmPrintPreviewNoChart
         If CurrFirstLine <> BaseLastLine Then
             ' The remaining range is skipped only when a header change or heading break on the
             ' final line already moved CurrFirstLine past the end.
-            If CurrOrientation Then
+            If CurrSuppressCaptions Then
                 Pages.Add(CurrReportHdr & "^!^" & CurrFirstLine & "^!^" & UBound(Lines))
             Else
                 ' NOTE: 2/17/2016
                 ' Special anti-watermarking logic
                 Pages.Add(Replace(CurrReportHdr, "^*SC", "^*") & "^!^" & CurrFirstLine & "^!^" & UBound(Lines))
-                CurrOrientation = False
+                CurrSuppressCaptions = False
             End If
         End If
 
@@ -467,7 +467,7 @@ Public Class frmPrintPreviewNoChart
         Dim ReportFont As Font
         Dim Pieces() As String
         Dim charWidth As Single
-        Dim drawScaling As Font
+        Dim drawFont As Font
         Dim found As Integer
         Dim searchText As String
         Dim sWordWidth As Single
@@ -557,29 +557,29 @@ Public Class frmPrintPreviewNoChart
                         PrtY += PrtLH
                     End If
                     If searchText <> "" Then
-                        drawScaling = If(PrintBold = True, ReportFont, PrtFont)
+                        drawFont = If(PrintBold = True, ReportFont, PrtFont)
                         ' This first measurement establishes how many "X's" fit in how much space.
                         ' In this way, a much better inference can be made as to how much space ANY letter 
                         ' takes up.
-                        charWidth = gbm.MeasureString("X", drawScaling).Width
+                        charWidth = gbm.MeasureString("X", drawFont).Width
                         ' This uses the same culture-aware, case-insensitive comparison as
                         ' cmdFind_Click, so highlights agree with what the search matched.
                         found = Lines(I).IndexOf(searchText, StringComparison.CurrentCultureIgnoreCase)
                         While found > -1
                             sWord = Lines(I).Substring(found, searchText.Length)
-                            sWordWidth = gbm.MeasureString(sWord, drawScaling).Width
+                            sWordWidth = gbm.MeasureString(sWord, drawFont).Width
                             ' MeasureString leaves trailing spaces out of the width it returns, so
                             ' a prefix ending in spaces would measure short. Appending "X" and
                             ' then subtracting one "X" width keeps those spaces. For a prefix "A10
                             ' " the offset is width("A10 X") minus width("X"), which includes the
                             ' space.
-                            oldWidth = gbm.MeasureString(Lines(I).Substring(0, found) & "X", drawScaling).Width - charWidth
+                            oldWidth = gbm.MeasureString(Lines(I).Substring(0, found) & "X", drawFont).Width - charWidth
                             ' The match is first painted over in the background colour and then
                             ' redrawn in red at the same spot. The row is PrtY - PrtLH because
                             ' PrtY was already advanced past this line above.
                             gbm.FillRectangle(New System.Drawing.SolidBrush(picView.BackColor), _
                                 (LM + 5 + oldWidth) + 2, PrtY - PrtLH, sWordWidth - 6, PrtLH)
-                            gbm.DrawString(sWord, drawScaling, Brushes.Red, LM + 5 + oldWidth, PrtY - PrtLH)
+                            gbm.DrawString(sWord, drawFont, Brushes.Red, LM + 5 + oldWidth, PrtY - PrtLH)
                             ' Moving one character past the start of the match lets overlapping
                             ' matches be found and makes the loop advance. Without it, IndexOf
                             ' would return the same position forever.
