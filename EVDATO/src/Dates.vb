@@ -120,15 +120,13 @@ Public Class Dates
     Public Shared Function Time_HHMM(ByVal MyTime As DateTime) As String
         '* Will return the current time in military HHmm format.
 
-        Dim legacy24 = MyTime.ToString("HHmm")
-        Time_HHMM = legacy24
+        Time_HHMM = MyTime.ToString("HHmm")
     End Function
 
     Public Shared Function Time_HHMM() As String
         '* Will return the current time in military HHmm format.
 
-        Dim legacy24 = Now.ToString("HHmm")
-        Time_HHMM = legacy24
+        Time_HHMM = Now.ToString("HHmm")
     End Function
 
     Public Shared Function YMD_MDCY(ByVal datein As String) As String
@@ -326,8 +324,7 @@ Public Class Dates
         Try
             ' Late bound: any object with a Text property works. A missing member or Nothing ends
             ' in the Catch and gives an empty string.
-            Dim D As String = S.text
-            Return ConvertDate(D)
+            Return ConvertDate(S.Text)
         Catch ex As Exception
             Return ""
         End Try
@@ -397,8 +394,7 @@ Public Class Dates
         S = S.Trim
 
         If IsDate(S) Then
-            Dim NewDate As DateTime = CDate(S)
-            Return NewDate.ToString("MM/dd/yyyy")
+            Return CDate(S).ToString("MM/dd/yyyy")
         End If
 
         Select Case S.Length
@@ -534,8 +530,7 @@ Public Class Dates
         End If
 
         If IsDate(M & "/" & D & "/" & Y) Then
-            Dim newdDate As DateTime = CDate(M & "/" & D & "/" & Y)
-            Return newdDate.ToString("MM/dd/yyyy")
+            Return CDate(M & "/" & D & "/" & Y).ToString("MM/dd/yyyy")
         End If
 
         Return ""
@@ -564,8 +559,7 @@ Public Class Dates
         ' Anything IsDate accepts is first reduced to four HHmm digits, so it takes the
         ' four-character branch below.
         If IsDate(S) Then
-            Dim TestTime As DateTime = CDate(S)
-            S = TestTime.ToString("HHmm")
+            S = CDate(S).ToString("HHmm")
         End If
 
         If Len(S) = 4 Then
@@ -832,8 +826,7 @@ Public Class Dates
 
         J = YMD_MDCY(ConvDate(S))
         If IsDate(J) Then
-            Dim NTime As DateTime = CDate(J)
-            Return NTime.ToString("dddd")
+            Return CDate(J).ToString("dddd")
         End If
 
         Return ""

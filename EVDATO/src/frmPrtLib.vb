@@ -40,7 +40,6 @@ Public Class Print
         'and passes back the font size as the return value.
 
         Dim i As Single
-        Dim WW As Single
         Dim increment As Single
         Dim s As SizeF
 
@@ -53,8 +52,7 @@ Public Class Print
             If i < MaximumFontSize Then PrtFont.Dispose()
             PrtFont = New Drawing.Font(FontName, i)
             s = g.MeasureString(New String("X", LineWidth), PrtFont)
-            WW = s.Width
-            If WW < PrintWidth Then Exit For
+            If s.Width < PrintWidth Then Exit For
         Next
         If PrtFont.Size < MinimumFontSize Then
             PrtFont = New Drawing.Font(FontName, MinimumFontSize)

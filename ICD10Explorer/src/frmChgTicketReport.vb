@@ -33,7 +33,7 @@ Public Class frmChgTicketReport
         If File.Exists(DataLocation & "ICD" & General.JRight((DefYear - 1).ToString, 2) & ".txt") Then
             cboYear.Items.Add(DefYear - 1)
         End If
-        If File.Exists(DataLocation & "ICD" & General.JRight((DefYear).ToString, 2) & ".txt") Then
+        If File.Exists(DataLocation & "ICD" & General.JRight(DefYear.ToString, 2) & ".txt") Then
             cboYear.Items.Add(DefYear)
         End If
         If File.Exists(DataLocation & "ICD" & General.JRight((DefYear + 1).ToString, 2) & ".txt") Then
@@ -81,7 +81,7 @@ Public Class frmChgTicketReport
                     ' Dots are dropped so "S72.001" and "S72001" become the same key. After that,
                     ' only the first entry of a duplicate is kept.
                     Row(0) = Row(0).Replace(".", "")
-                    If (Row(0)).Trim.Length >= 3 Then
+                    If Row(0).Trim.Length >= 3 Then
                         If Not ChargeDxs.ContainsKey(Row(0)) Then
                             ChargeDxs.Add(Row(0), Row(2))
                         End If

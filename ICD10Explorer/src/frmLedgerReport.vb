@@ -505,10 +505,10 @@ Public Class frmLedgerReport
                 frqstring = (999999 - RptDx.Count).ToString("000000")
                 ' The code is padded to seven characters, so ties between equal counts sort by
                 ' code.
-                sortkey = (frqstring) & (kvp.Key & "       ").Substring(0, 7)
+                sortkey = frqstring & (kvp.Key & "       ").Substring(0, 7)
             Else
                 ' With a constant prefix, the list sorts by code alone.
-                sortkey = ("000000") & (kvp.Key & "       ").Substring(0, 7)
+                sortkey = "000000" & (kvp.Key & "       ").Substring(0, 7)
             End If
 
             ' Tab-separated fields are the sort key, the account count, the most recent date, and

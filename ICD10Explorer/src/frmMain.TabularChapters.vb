@@ -364,7 +364,7 @@ Partial Public Class frmMain
     End Function
 
     Private Function AddChapterNodes(ByRef tvw As TreeView, ByRef chapter As ICD10Chapter) As TreeNode
-        Dim arr As New Collection
+        Dim arr As Collection
         Dim ndeChapter As TreeNode
         Dim str As String
         Dim i As Integer
@@ -404,16 +404,13 @@ Partial Public Class frmMain
     End Function
 
     Private Function AddSectionNodes(ByRef tvw As TreeView, ByVal tnd As TreeNode, ByVal section As ICD10Section) As TreeNode
-        Dim arr As New Collection
+        Dim arr As Collection
         Dim ndeSection As TreeNode
         Dim str As String
         Dim i As Integer
-        Dim gr As Graphics
 
         'Save section
         str = "Section " & section.Range & ". " & section.Desc
-        gr = tvw.CreateGraphics()
-        gr.Dispose()
 
         arr = WordwrapText(str, tvw, tnd.Level)
         ndeSection = tnd.Nodes.Add(arr(1))
