@@ -970,13 +970,13 @@ Public Class frmPrintPreviewNoChart
                     Then Exit Sub
         End With
 
-        ' 2. Check user choices
+        ' Check user choices
         If Me.dlgPrint.PrinterSettings.PrintRange = Printing.PrintRange.AllPages _
             Then
-            ' 3. Print all pages in file
+            ' Print all pages in file
             PrintEntireReport()
         Else
-            ' 4. Print a page range
+            ' Print a page range
             Me.prdPages.DocumentName = "Review Print File"
             Me.prdPages.PrinterSettings = Me.dlgPrint.PrinterSettings
             If Me.dlgPrint.PrinterSettings.PrintRange = Printing.PrintRange.Selection Then
