@@ -52,18 +52,18 @@ Public Class frmLedgerReport
     Private Sub DateRange_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtFrom.Validating, txtTo.Validating
 
         'parse and validate the date
-        Dim DateBoxText As Boolean
-        Dim TheDate As TextBox
-        TheDate = CType(sender, TextBox)
-        DateBoxText = True
+        Dim HadText As Boolean
+        Dim DateBox As TextBox
+        DateBox = CType(sender, TextBox)
+        HadText = True
         ' An empty box may lose focus. Non-empty text that DC_ParseDate turns into "" keeps the
         ' focus on the box.
-        If TheDate.Text.Trim = "" Then
-            DateBoxText = False
+        If DateBox.Text.Trim = "" Then
+            HadText = False
         End If
-        TheDate.Text = EVDATO.Dates.DC_ParseDate(TheDate.Text)
-        If DateBoxText = True Then
-            If TheDate.Text = "" Then
+        DateBox.Text = EVDATO.Dates.DC_ParseDate(DateBox.Text)
+        If HadText = True Then
+            If DateBox.Text = "" Then
                 e.Cancel = True
             End If
         End If
@@ -523,7 +523,7 @@ Public Class frmLedgerReport
 
     Private Function PrintReport() As Boolean
         '
-        Dim SR As System.IO.StreamWriter
+        Dim SW As System.IO.StreamWriter
         Dim line As String = ""
         Dim la() As String
         Dim ProgressCount As Integer
@@ -539,26 +539,26 @@ Public Class frmLedgerReport
         End If
 
         ' The file name must match the PrintFile path set in cmdOk_Click.
-        SR = New System.IO.StreamWriter(General.DataPath & "ICD10ExplorerLedgerReport" & General.PortNumber & ".Prt")
+        SW = New System.IO.StreamWriter(General.DataPath & "ICD10ExplorerLedgerReport" & General.PortNumber & ".Prt")
         ' The preview splits the file at vbCrLf, whatever line end the platform writes.
-        SR.NewLine = vbCrLf
-        SR.WriteLine("M/D Prt")
-        SR.WriteLine("^*^^Ledger Diagnosis Report^^For " & Me.txtFrom.Text & " To " & Me.txtTo.Text & If(Me.chkSort.Checked = True, " (Sorted)", "") & If(Me.chkTop80.Checked = True, " (Top 80)", "") & "^^^^^^122^^" & General.Practice & "^^" & General.PortNumber & "^^" & Now.ToString("MM/dd/yyyy"))
+        SW.NewLine = vbCrLf
+        SW.WriteLine("M/D Prt")
+        SW.WriteLine("^*^^Ledger Diagnosis Report^^For " & Me.txtFrom.Text & " To " & Me.txtTo.Text & If(Me.chkSort.Checked = True, " (Sorted)", "") & If(Me.chkTop80.Checked = True, " (Top 80)", "") & "^^^^^^122^^" & General.Practice & "^^" & General.PortNumber & "^^" & Now.ToString("MM/dd/yyyy"))
 
         ' This removes the trailing comma. cmdOk_Click guarantees at least one doctor, so Doctors
         ' is not empty here.
         Doctors = Doctors.Substring(0, Doctors.Length - 1)
         la = Split(Doctors, ",")
-        SR.WriteLine(" ")
-        SR.WriteLine("^B")
+        SW.WriteLine(" ")
+        SW.WriteLine("^B")
         ' When every listed doctor is checked, the report says so instead of listing IDs.
         If la.Count = Me.lvwDoctors.Items.Count Then
-            SR.WriteLine("Report generated for all doctors.")
+            SW.WriteLine("Report generated for all doctors.")
         Else
-            SR.WriteLine("Report restricted to the following doctors:")
-            SR.WriteLine("    " & Doctors)
+            SW.WriteLine("Report restricted to the following doctors:")
+            SW.WriteLine("    " & Doctors)
         End If
-        SR.WriteLine(" ")
+        SW.WriteLine(" ")
 
         For Each line In Me.SortedDx
 
@@ -582,12 +582,12 @@ Public Class frmLedgerReport
 
                 ' The separator between entries depends only on the From date.
                 If CDate(Me.txtFrom.Text) >= CDate("10/01/2015") Then
-                    SR.WriteLine(" ")
+                    SW.WriteLine(" ")
                 Else
-                    SR.WriteLine("^-")
+                    SW.WriteLine("^-")
                 End If
-                SR.WriteLine("^B")
-                SR.WriteLine("Diagnosis: " & (If(la(3) = "10", FormatICD10(Dx), Dx)) & ",  Accounts " & la(1) & ", Most Recent Service Date " & la(2))
+                SW.WriteLine("^B")
+                SW.WriteLine("Diagnosis: " & (If(la(3) = "10", FormatICD10(Dx), Dx)) & ",  Accounts " & la(1) & ", Most Recent Service Date " & la(2))
 
                 If la(3) = "10" Then
 
@@ -600,35 +600,35 @@ Public Class frmLedgerReport
                             ' Entries hold short and long text separated by "][". Appending "]["
                             ' guarantees la(1) exists. For example, "Foo" becomes {"Foo", ""}.
                             la = Split(DX10Descs.Item(Dx) & "][", "][")
-                            SR.WriteLine("Descriptions: " & General.JLeft(If(la(0).Trim = "", la(1), la(0)), 106))
+                            SW.WriteLine("Descriptions: " & General.JLeft(If(la(0).Trim = "", la(1), la(0)), 106))
                             If la(0).Trim <> "" And la(1).Trim <> "" Then
-                                SR.WriteLine("              " & General.JLeft(la(1), 106))
+                                SW.WriteLine("              " & General.JLeft(la(1), 106))
                             End If
                         Else
-                            SR.WriteLine("Unknown ICD-10 Diagnosis Code!")
+                            SW.WriteLine("Unknown ICD-10 Diagnosis Code!")
                         End If
                     Else
                         'read the dg10 to get the descriptions
                         If Dg10.Read(Dx) = True Then
-                            SR.WriteLine("Descriptions: " & General.JLeft(If(Dg10.ShortDescription.Trim = "", Dg10.Description, Dg10.ShortDescription), 106))
+                            SW.WriteLine("Descriptions: " & General.JLeft(If(Dg10.ShortDescription.Trim = "", Dg10.Description, Dg10.ShortDescription), 106))
                             If Dg10.ShortDescription.Trim <> "" And Dg10.Description.Trim <> "" Then
-                                SR.WriteLine("              " & General.JLeft(Dg10.Description, 106))
+                                SW.WriteLine("              " & General.JLeft(Dg10.Description, 106))
                             End If
                         Else
-                            SR.WriteLine("Unknown ICD-10 Diagnosis Code!")
+                            SW.WriteLine("Unknown ICD-10 Diagnosis Code!")
                         End If
                     End If
                 Else
                     If Dg9.Read(Dx) = True Then
-                        SR.WriteLine("Descriptions: " & General.JLeft(Dg9.ShortDescription, 106))
-                        SR.WriteLine("              " & General.JLeft(Dg9.LongDescription, 106))
+                        SW.WriteLine("Descriptions: " & General.JLeft(Dg9.ShortDescription, 106))
+                        SW.WriteLine("              " & General.JLeft(Dg9.LongDescription, 106))
                     Else
-                        SR.WriteLine("Unknown Diagnosis Code! No approximation mapping.")
+                        SW.WriteLine("Unknown Diagnosis Code! No approximation mapping.")
                         ' An unknown ICD-9 code gets no approximation section.
                         Continue For
                     End If
                     'ICD10 Approximate 
-                    SR.WriteLine("ICD10 Approximate Code(s)")
+                    SW.WriteLine("ICD10 Approximate Code(s)")
                     GemData = GetFormattedGemData9To10(Dx)
                     ' The approximated ICD-10 codes are collected into Dx10s for the closing list
                     ' printed after the main report.
@@ -638,14 +638,14 @@ Public Class frmLedgerReport
                         For Each GemDataLine In GemDatas
                             If GemDataLine.ToUpper = "OR" Then
                                 'insert a blank line
-                                SR.WriteLine("^B")
-                                SR.WriteLine("Or")
+                                SW.WriteLine("^B")
+                                SW.WriteLine("Or")
                             ElseIf GemDataLine.Length > 4 AndAlso GemDataLine.Substring(0, 4).ToUpper = "FOR:" Then
                                 'insert a blank line
-                                SR.WriteLine("^B")
-                                SR.WriteLine(GemDataLine.Substring(0, 8) & "." & GemDataLine.Substring(8))
+                                SW.WriteLine("^B")
+                                SW.WriteLine(GemDataLine.Substring(0, 8) & "." & GemDataLine.Substring(8))
                             Else
-                                SR.WriteLine(GemDataLine)
+                                SW.WriteLine(GemDataLine)
                             End If
                         Next
                     End If
@@ -657,19 +657,19 @@ Public Class frmLedgerReport
         '
         If Me.ReportCancelled = True Then
             'close file
-            SR.Close()
-            SR.Dispose()
+            SW.Close()
+            SW.Dispose()
             Return False
         End If
         '
         'If there is any ICD10 code with an ICD9 approx, print the listing here.
         If Me.Dx10s.Count < 1 Then
-            SR.Close()
-            SR.Dispose()
+            SW.Close()
+            SW.Dispose()
             Return True
         End If
         '
-        SR.WriteLine("^*^^List of ICD-10 Codes from ICD-9 Approximations in Ledger Report^^For " & Me.txtFrom.Text & " To " & Me.txtTo.Text & If(Me.chkSort.Checked = True, " (Sorted)", "") & If(Me.chkTop80.Checked = True, " (Top 80)", "") & "^^Code    Description^^^^122^^" & General.Practice & "^^" & General.PortNumber & "^^" & Now.ToString("MM/dd/yyyy"))
+        SW.WriteLine("^*^^List of ICD-10 Codes from ICD-9 Approximations in Ledger Report^^For " & Me.txtFrom.Text & " To " & Me.txtTo.Text & If(Me.chkSort.Checked = True, " (Sorted)", "") & If(Me.chkTop80.Checked = True, " (Top 80)", "") & "^^Code    Description^^^^122^^" & General.Practice & "^^" & General.PortNumber & "^^" & Now.ToString("MM/dd/yyyy"))
 
         Dx10s.Sort()
 
@@ -682,12 +682,12 @@ Public Class frmLedgerReport
 
             DxDesc = GetDx10Desc(Dx)
             ' The code column is padded to nine characters and the description is cut to 110.
-            SR.WriteLine(General.JPadRight(FormatICD10(Dx), 9) & ((DxDesc & Space(110)).Substring(0, 110).Trim))
+            SW.WriteLine(General.JPadRight(FormatICD10(Dx), 9) & ((DxDesc & Space(110)).Substring(0, 110).Trim))
 
         Next
 
-        SR.Close()
-        SR.Dispose()
+        SW.Close()
+        SW.Dispose()
         '
         Return True
         '
